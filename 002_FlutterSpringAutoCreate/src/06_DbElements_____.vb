@@ -43,7 +43,7 @@ Public Class DbElementsマップ作成
     ''' value in column 2, and the dictionary is stored under that value, trimmed and lowercased. A
     ''' second pass then adds Japanese-name entries.
     ''' </summary>
-    Public Sub DbElementsマップ作成実行(ByRef DbElement達マップ As Scripting.Dictionary)
+    Public Sub DbElementsマップ作成(ByRef DbElement達マップ As Scripting.Dictionary)
 
         Const 項目始まり行 As Integer = 7
         Dim DbElement達 As New Scripting.Dictionary

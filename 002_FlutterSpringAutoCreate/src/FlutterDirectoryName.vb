@@ -4,7 +4,7 @@ Imports NPOI.HPSF
 
 Public Class FlutterAmendViewとRegisterView作成
 
-    Public Sub Flutter_Amend_Register_view作成()
+    Public Sub FlutterAmendViewとRegisterView作成()
 
         Dim DBWork As FlutterWidgets項目作成
 
@@ -47,7 +47,7 @@ Public Class FlutterAmendViewとRegisterView作成
         For idxI As Object = 1 To UBound(C_idx検索後表示項目順配列)
             idx検索後item = C_idx検索後表示項目順配列(idxI)
             ''idx 検索後表示項目順配列 の項目数分ループする
-            widgetText2 = widgetText2 & DBWork.項目作成Widget(idx検索後item, "", "AV", outText)
+            widgetText2 = widgetText2 & DBWork.Flutter_hinagata_出力行(idx検索後item, "", "AV", outText)
         Next
 
         Dim modelText(1, 2) As Object
@@ -174,7 +174,7 @@ End Class
 Public Class FlutterDetailView作成
 
 
-    Public Sub Flutter_Detail_view作成()
+    Public Sub FlutterDetailView作成()
         Dim idx検索後item As Object
 
         Dim prgName As Object
@@ -256,7 +256,7 @@ Public Class FlutterDetailView作成
             idx検索後item = C_idx検索後表示項目順配列(idxOWItemLoop)
 
             ims = ims _
-                & DBWork.項目作成Widget(idx検索後item, "", "DV", outText)
+                & DBWork.Flutter_hinagata_出力行(idx検索後item, "", "DV", outText)
 
         Next
 

@@ -9,7 +9,7 @@ Public Class FlutterListView作成
     ''' Builds the list-screen source for the table named in cell (1, 3) and writes it as
     ''' "&lt;name&gt;_list.dart" under that name's folder.
     ''' </summary>
-    Sub テーブル入力作成()
+    Sub FlutterListView作成()
         Dim i, base, listStr, srchItemStr, showItemStr, dbCodeItemAry
 
         base = キャメル変換(Cells(1, 3))
@@ -37,7 +37,7 @@ Public Class FlutterListView作成
         ' Index 0 of the order array is not used; fields start at 1.
         For idx検索順Wk = 1 To UBound(C_idx検索項目順配列)
             i = C_idx検索項目順配列(idx検索順Wk)
-            srchItemStr = srchItemStr & w1.項目定義作成(i, "SRCH", "LS", dbCodeItemAry)
+            srchItemStr = srchItemStr & w1.Flutter_hinagata_出力行(i, "SRCH", "LS", dbCodeItemAry)
         Next
 
         Dim hinagataAffairsForSrchFlutterLS(1, 2) As Object
@@ -86,13 +86,13 @@ Public Class FlutterListView作成
 
         For idx検索順Wk = 1 To UBound(C_idx検索後表示項目順配列)
             i = C_idx検索後表示項目順配列(idx検索順Wk)
-            showItemStr = showItemStr & w1.項目定義作成(i, "", "LV", dbCodeItemAry)
+            showItemStr = showItemStr & w1.Flutter_hinagata_出力行(i, "", "LV", dbCodeItemAry)
         Next
 
         Dim sortableStr As String = ""
         For idx検索順Wk = 1 To UBound(C_idx検索後表示項目順配列)
             i = C_idx検索後表示項目順配列(idx検索順Wk)
-            sortableStr = sortableStr & w1.項目定義作成(i, "", "昇順降順項目", "")
+            sortableStr = sortableStr & w1.Flutter_hinagata_出力行(i, "", "昇順降順項目", "")
         Next
         ' Drops the first and last character of the joined text, e.g. ",a,b," (length 5) becomes
         ' Mid(…, 2, 3) = "a,b". With no display fields the length goes negative and Mid throws.
@@ -101,7 +101,7 @@ Public Class FlutterListView作成
         Dim titlesStr As String = ""
         For idx検索順Wk = 1 To UBound(C_idx検索後表示項目順配列)
             i = C_idx検索後表示項目順配列(idx検索順Wk)
-            titlesStr = titlesStr & w1.項目定義作成(i, "", "昇順降順項目タイトル", "")
+            titlesStr = titlesStr & w1.Flutter_hinagata_出力行(i, "", "昇順降順項目タイトル", "")
         Next
         titlesStr = Mid(titlesStr, 2, Len(titlesStr) - (Len(",") + 1))
 

@@ -130,9 +130,6 @@ Public Class Form1
         Dim sheetValues(,) As Object
         Dim 枝番 As Integer = 0
 
-        ' On .NET 6, shift_jis is only available after this provider is registered. Without it,
-        ' GetEncoding throws.
-        System.Text.Encoding.RegisterProvider(System.Text.CodePagesEncodingProvider.Instance)
         Try
             ' Opens in append mode, so each run adds to the same log. If the file cannot be
             ' opened, the handler stops before any other work.
@@ -365,7 +362,6 @@ Public Class Form1
         Dim daimei As String
         Dim tableId As String
         Dim DaimeiNm As String
-        System.Text.Encoding.RegisterProvider(System.Text.CodePagesEncodingProvider.Instance)
         Try
             sw = New System.IO.StreamWriter(DirectoryName & "\チェック及び実行結果メッセージ.txt", True, System.Text.Encoding.GetEncoding("shift_jis"))
         Catch ex As Exception
@@ -598,7 +594,6 @@ Public Class Form1
         Dim ws_cd As Worksheet = Nothing
         Dim i_Idx As Integer
 
-        System.Text.Encoding.RegisterProvider(System.Text.CodePagesEncodingProvider.Instance)
         Try
             sw = New System.IO.StreamWriter(DirectoryName & "\チェック及び実行結果メッセージ.txt", True, System.Text.Encoding.GetEncoding("shift_jis"))
         Catch ex As Exception

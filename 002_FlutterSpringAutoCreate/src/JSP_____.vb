@@ -4,7 +4,7 @@ Public Class JSP項目値作成
     ''' kinds return a header cell, and all other kinds return the row's input or display cells.
     ''' Returns an empty string when no branch applies.
     ''' </summary>
-    Function 項目値作成(ByRef j, ByRef SRCH区分, ByRef KBN, ByRef DBコード項目Array)
+    Function JSP項目値作成(ByRef j, ByRef SRCH区分, ByRef KBN, ByRef DBコード項目Array)
         Dim tmp_val1, val1, val2, val3, val4, val5, tag_name_t, wk, 属性長, val_fromto, tag_name_d, wk_title2, tmp_del, wk_width, tag_size, i, num_flg
         ' Indent prefixes for the th:block lines. tag_size is used for the hidden input placed
         ' inside a block.
@@ -125,7 +125,7 @@ Public Class JSP項目値作成
                 End If
             End If
 
-            項目値作成 = val3
+            JSP項目値作成 = val3
 
 
         Else
@@ -136,7 +136,7 @@ Public Class JSP項目値作成
                 If KBN = "AV" Or
                     KBN = "LAV" Or
                     KBN = "LRV" Then
-                    項目値作成 = ""
+                    JSP項目値作成 = ""
                     Exit Function
                 End If
             End If
@@ -733,7 +733,7 @@ Public Class JSP項目値作成
                 val3 = Replace(val3, "■{TD_ITEM_LBL}■", "")
 
             End If
-            項目値作成 = val3
+            JSP項目値作成 = val3
         End If
 
     End Function

@@ -13,7 +13,7 @@ Public Class TemplateなどOtaasuke
     ''' The constants must be read first because their values are copied into the login table when
     ''' it is filled.
     ''' </summary>
-    Sub q()
+    Sub TemplateなどOtaasuke()
         '################################################
         C_SYSTEM_TITLE_KANJI = CellsForコンスタント(3, 13)
         C_TEL_HYOUJI = CellsForコンスタント(4, 13)

@@ -539,7 +539,7 @@ Module Module4_Utils
         プログラム名作成2 = キャメル変換(LCase(str), False)
     End Function
 
-    Public Function キャメル変換(ByRef str, ByRef is先頭大文字)
+    Public Function キャメル変換(ByRef str, Optional ByRef is先頭大文字 = False)
         キャメル変換 = キャメル変換Forキャメル(LCase(Trim(str)), is先頭大文字)
     End Function
     ''' <summary>

@@ -1,6 +1,6 @@
 Public Class RegisterList作成
 
-    Public Sub p()
+    Public Sub RegisterList作成()
         Dim FldNo, Fld定義, j, htmSrc, s, LineNo, htmSrc1, htmSrc2, DBコード配列, x, y, z, Gyo, ImgFile一覧
 
         j = キャメル変換(Cells(1, 3), False)
@@ -59,7 +59,7 @@ Public Class RegisterList作成
             If ((z * x) <> y) And (LineNo = z) Then C_ROWSPAN = " rowspan=""" & x & """"
 
             Fld定義 = C_idxRegister表示項目順配列(FldNo)
-            s = s & basJsp.l(Fld定義, "", "タイトルTD2", DBコード配列) & vbNewLine
+            s = s & basJsp.JSP項目値作成(Fld定義, "", "タイトルTD2", DBコード配列) & vbNewLine
             LineNo = LineNo + 1
         Next
         C_ROWSPAN = ""
@@ -85,7 +85,7 @@ Public Class RegisterList作成
                 ' C_ROWSPAN is shared state set before each cell is built, so second-row cells
                 ' must start with it cleared.
                 C_ROWSPAN = ""
-                s = s & basJsp.l(Fld定義, "", "タイトルTD2", DBコード配列) & vbNewLine
+                s = s & basJsp.JSP項目値作成(Fld定義, "", "タイトルTD2", DBコード配列) & vbNewLine
             Next
             s = s & vbTab & vbTab & vbTab & "</tr>" & vbNewLine
         End If
@@ -115,7 +115,7 @@ Public Class RegisterList作成
             'データ行のセル作成(area)
             Fld定義 = C_idxRegister表示項目順配列(FldNo)
 
-            htmSrc1 = htmSrc1 & basJsp.l(Fld定義, "", "LRV", DBコード配列) & vbNewLine
+            htmSrc1 = htmSrc1 & basJsp.JSP項目値作成(Fld定義, "", "LRV", DBコード配列) & vbNewLine
             Gyo = Gyo + 1
         Next
 
@@ -134,7 +134,7 @@ Public Class RegisterList作成
                 'データ行のセル作成(area)
                 Fld定義 = C_idxRegister表示項目順配列(FldNo)
                 C_ROWSPAN = ""
-                htmSrc2 = htmSrc2 & basJsp.l(Fld定義, "", "LRV", DBコード配列) & vbNewLine
+                htmSrc2 = htmSrc2 & basJsp.JSP項目値作成(Fld定義, "", "LRV", DBコード配列) & vbNewLine
             Next
 
             htmSrc2 = htmSrc2 & vbTab & vbTab & vbTab & "</tr>" & vbNewLine

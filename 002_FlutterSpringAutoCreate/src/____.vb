@@ -2,7 +2,7 @@ Imports FlutterSpringAutoCreate.Module2_Consts
 Imports FlutterSpringAutoCreate.Module3
 Imports FlutterSpringAutoCreate.Module4_Utils
 Public Class ListViewとActionStrView作成
-    Sub Listselect()
+    Sub ListViewとActionStrView作成()
         Dim h As Object
         Dim KEY1 As Object
         Dim line_s As Object
@@ -42,7 +42,7 @@ Public Class ListViewとActionStrView作成
         WK_DB_NAME = DBコード項目Array作成(C_idx検索項目順配列, "SRCH", "LS")
         For KEY1 = 1 To UBound(C_idx検索項目順配列, 1)
             h = C_idx検索項目順配列(KEY1)
-            My2レコードタイプ = My2レコードタイプ & wk_Db定義.項目コードV(h, "SRCH", "LS", WK_DB_NAME) & vbCrLf  '項目名のコード
+            My2レコードタイプ = My2レコードタイプ & wk_Db定義.JSP項目値作成(h, "SRCH", "LS", WK_DB_NAME) & vbCrLf  '項目名のコード
         Next
         ky検索後表示項目数 = UBound(C_idx検索後表示項目順配列, 1)
         ky検索後表示項目数2 = 1
@@ -105,7 +105,7 @@ Public Class ListViewとActionStrView作成
                 C_ROWSPAN = " rowspan=""" & ky検索後表示項目数2 & """"
             End If
             h = C_idx検索後表示項目順配列(KEY1)
-            row上 = row上 & wk_Db定義.項目コードV(h, "", "タイトルTD", WK_DB_NAME) & vbCrLf
+            row上 = row上 & wk_Db定義.JSP項目値作成(h, "", "タイトルTD", WK_DB_NAME) & vbCrLf
             td検索項目上TD = td検索項目上TD + 1
         Next
 
@@ -121,7 +121,7 @@ Public Class ListViewとActionStrView作成
                 C_ROWSPAN = " rowspan=""" & ky2検索後表示項目数2 & """"
             End If
             h = C_idx検索後Amend表示項目順配列(KEY1)
-            row下 = row下 & wk_Db定義.項目コードV(h, "", "タイトルTD3", WK_DB_NAME2) & vbCrLf
+            row下 = row下 & wk_Db定義.JSP項目値作成(h, "", "タイトルTD3", WK_DB_NAME2) & vbCrLf
             td検索項目下TD = td検索項目下TD + 1
         Next
 
@@ -152,7 +152,7 @@ Public Class ListViewとActionStrView作成
                 h = C_idx検索後表示項目順配列(KEY1)
                 C_ROWSPAN = ""
 
-                row上 = row上 & wk_Db定義.項目コードV(h, "", "タイトルTD", WK_DB_NAME) & vbCrLf
+                row上 = row上 & wk_Db定義.JSP項目値作成(h, "", "タイトルTD", WK_DB_NAME) & vbCrLf
             Next
             row上 = row上 & vbTab & vbTab & vbTab & "</tr>" & vbCrLf
         End If
@@ -165,7 +165,7 @@ Public Class ListViewとActionStrView作成
                 h = C_idx検索後Amend表示項目順配列(KEY1)
                 C_ROWSPAN = ""
 
-                row下 = row下 & wk_Db定義.項目コードV(h, "", "タイトルTD3", WK_DB_NAME) & vbCrLf
+                row下 = row下 & wk_Db定義.JSP項目値作成(h, "", "タイトルTD3", WK_DB_NAME) & vbCrLf
             Next
             row下 = row下 & vbTab & vbTab & vbTab & "</tr>" & vbCrLf
         End If
@@ -198,7 +198,7 @@ Public Class ListViewとActionStrView作成
                 C_ROWSPAN = " rowspan=""" & ky検索後表示項目数2 & """"
             End If
             h = C_idx検索後表示項目順配列(KEY1)
-            BIKO = BIKO & wk_Db定義.項目コードV(h, "", "LV", WK_DB_NAME) & vbCrLf
+            BIKO = BIKO & wk_Db定義.JSP項目値作成(h, "", "LV", WK_DB_NAME) & vbCrLf
             td検索後表示項目上TD2 = td検索後表示項目上TD2 + 1
         Next
 
@@ -212,7 +212,7 @@ Public Class ListViewとActionStrView作成
                 C_ROWSPAN = " rowspan=""" & ky2検索後表示項目数2 & """"
             End If
             h = C_idx検索後Amend表示項目順配列(KEY1)
-            cells項 = cells項 & wk_Db定義.項目コードV(h, "", "LAV", WK_DB_NAME2) & vbCrLf
+            cells項 = cells項 & wk_Db定義.JSP項目値作成(h, "", "LAV", WK_DB_NAME2) & vbCrLf
             td検索後表示項目下TD2 = td検索後表示項目下TD2 + 1
         Next
 
@@ -224,7 +224,7 @@ Public Class ListViewとActionStrView作成
                 h = C_idx検索後表示項目順配列(KEY1)
                 C_ROWSPAN = ""
 
-                cells樹 = cells樹 & wk_Db定義.項目コードV(h, "", "LV", WK_DB_NAME) & vbCrLf
+                cells樹 = cells樹 & wk_Db定義.JSP項目値作成(h, "", "LV", WK_DB_NAME) & vbCrLf
             Next
             cells樹 = cells樹 & vbTab & vbTab & vbTab & vbTab & "</tr>" & vbCrLf
         End If
@@ -238,7 +238,7 @@ Public Class ListViewとActionStrView作成
                 h = C_idx検索後Amend表示項目順配列(KEY1)
                 C_ROWSPAN = ""
 
-                cells填 = cells填 & wk_Db定義.項目コードV(h, "", "LAV", WK_DB_NAME2) & vbCrLf
+                cells填 = cells填 & wk_Db定義.JSP項目値作成(h, "", "LAV", WK_DB_NAME2) & vbCrLf
             Next
             cells填 = cells填 & vbTab & vbTab & vbTab & vbTab & "</tr>" & vbCrLf
         End If

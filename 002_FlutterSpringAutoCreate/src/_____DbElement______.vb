@@ -4,7 +4,7 @@ Public Class テーブル内DbElement達マップ作成
     End Sub
 
     'テーブル内DbElement達を定義するマップ作成
-    Public Sub マップ作成(ByRef テーブル内DbElement達マップ As Scripting.Dictionary, ByRef テーブル内通常Element項目名達マップ As Scripting.Dictionary)
+    Public Sub テーブル内DbElement達マップ作成(ByRef テーブル内DbElement達マップ As Scripting.Dictionary, ByRef テーブル内通常Element項目名達マップ As Scripting.Dictionary)
         Dim tbPMs As Scripting.Dictionary = New Scripting.Dictionary
 
         Dim row As Object

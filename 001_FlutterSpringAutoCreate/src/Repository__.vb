@@ -1,8 +1,0 @@
-Option Explicit On
-Option Infer Off
-''' <summary>
-''' Declares no members, so instances carry no state or behavior.
-''' </summary>
-Public Class Repository作成
-
-End Class
