@@ -58,12 +58,20 @@ Public Class 画面操作
         Loop
     End Function
 
-    Private Shared Function サンプルの場所() As String
+    Private Shared Function 置き場所() As String
         Dim d As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until Directory.Exists(Path.Combine(d, "002_FlutterSpringAutoCreate", "sample"))
+        Do Until Directory.Exists(Path.Combine(d, "stubs"))
             d = Path.GetDirectoryName(d.TrimEnd(Path.DirectorySeparatorChar))
         Loop
-        Return Path.Combine(d, "002_FlutterSpringAutoCreate", "sample")
+        Return d
+    End Function
+
+    Private Shared Function サンプルの場所() As String
+        Return Path.Combine(置き場所(), "002_FlutterSpringAutoCreate", "sample")
+    End Function
+
+    Public Shared Function スタブの場所() As String
+        Return Path.Combine(置き場所(), "stubs")
     End Function
 
     Private Shared Sub フォルダコピー(元 As String, 先 As String)

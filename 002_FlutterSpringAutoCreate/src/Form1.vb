@@ -516,8 +516,8 @@ Public Class Form1
                 rowIdx = rowIdx + 1
             Loop
 
-            If rowIdx = 0 Then
-                ' With no scanned rows, the name covers one cell; otherwise it covers the entries
+            If colCnt = 0 Then
+                ' With no entries written, the name covers one cell; otherwise it covers the entries
                 ' written. For example, row 3, col 11 and colCnt 5 give R3C11:R7C11.
                 ' ActiveWorkbook is the only workbook open in this hidden instance.
                 oXL.ActiveWorkbook.Names.Add("★コードＩＤ一覧★", "=★TOOL用コンスタント★!R" & row & "C" & col & ":" & "R" & row & "C" & col)
@@ -683,7 +683,7 @@ Public Class Form1
             End If
             'DBMS
             If cells(3, 5).Text.ToString <> "MySQL" Then
-                Call MsgAndFileOnCells(SheetName, cells(1, 5), "DBMSに""MySQL""を設定してください。" & vbCrLf &
+                Call MsgAndFileOnCells(SheetName, cells(3, 5), "DBMSに""MySQL""を設定してください。" & vbCrLf &
                                   "「MySQL」に変更します。",
                               sw, MessageBoxIcon.Warning)
                 cells(3, 5).Value = "MySQL"
@@ -836,7 +836,7 @@ Public Class Form1
 
     End Sub
 
-    Public Sub KouMokuCheck(ByVal Target As Excel.Range, ByVal シーケンス件数 As Integer, ByVal oSheets As Excel.Sheets, ByVal SheetName As String, ByVal sw As System.IO.StreamWriter)
+    Public Sub KouMokuCheck(ByVal Target As Excel.Range, ByRef シーケンス件数 As Integer, ByVal oSheets As Excel.Sheets, ByVal SheetName As String, ByVal sw As System.IO.StreamWriter)
         Dim ws1 As Worksheet = oSheets(SheetName)
         Dim c1 As Excel.Range = ws1.Cells
         Dim cd_sheet As Worksheet = Nothing
