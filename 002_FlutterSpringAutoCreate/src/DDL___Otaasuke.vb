@@ -59,7 +59,7 @@ Public Class DDL文作成Otaasuke
                 ' is unused.
                 j = 0
                 Do While CellsOnIDX(シートidx, idx, 4) <> ""
-                    If CellsOnIDX(シートidx, idx, 5) <> "" And CellsOnIDX(シートidx, idx, 5) > j Then
+                    If CellsOnIDX(シートidx, idx, 5) <> "" AndAlso CellsOnIDX(シートidx, idx, 5) > j Then
                         j = CInt(CellsOnIDX(シートidx, idx, 5))
                     End If
                     idx = idx + 1
@@ -104,7 +104,7 @@ Public Class DDL文作成Otaasuke
 
         sqls = hinagataグループ名指定のhinagata変換(hinagataSql, "create_dbkaz_DDL.sql_部品.txt", 置換配列)
 
-        フォルダ指定File出力("\作成先フォルダ\flutter-spring-veltenor01u\sql", "create_" & スキーマ名 & "_DDL.sql", sqls)
+        フォルダ指定File出力(C_BASE_SQL_DIR, "create_" & スキーマ名 & "_DDL.sql", sqls)
 
     End Sub
 

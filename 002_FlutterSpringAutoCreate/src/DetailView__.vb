@@ -14,7 +14,7 @@ Public Class DetailView作成
         idx = 10
         i = 0
         Do While Cells(idx, 4) <> ""
-            If Cells(idx, 5) <> "" And Cells(idx, 5) > i Then
+            If Cells(idx, 5) <> "" AndAlso Cells(idx, 5) > i Then
                 i = CInt(Cells(idx, 5))
             End If
             idx = idx + 1
@@ -49,7 +49,7 @@ Public Class DetailView作成
 
         htmlテーブル行 = hinagata_Detail作成(UCase(Cells(2, 3)), キャメルテーブル, modelKens, htmlテーブル行)
 
-        フォルダ指定File出力("\作成先フォルダ\flutter-spring-veltenor01u\src\main\resources\templates\members\admin\" & キャメルテーブル, キャメルテーブル & "Detail.html", htmlテーブル行)
+        フォルダ指定File出力(C_BASE_RESRC_TEMP_MEMBRS_DIR & "\" & キャメルテーブル, キャメルテーブル & "Detail.html", htmlテーブル行)
 
         jsp項目作成クラス = Nothing
 

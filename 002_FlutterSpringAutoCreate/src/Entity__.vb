@@ -355,7 +355,7 @@ Public Class Entity作成
 
             ' Key placeholders come from dbElement達マップ; table and item column values come from
             ' this second map for the same table name.
-            dbElements = DbElement達マップ(tableName)
+            dbElements = Module2_Consts.DbElement達マップ(tableName)
             width = dbElement達マップ("分類WK")
 
             If width = "大分類" Or width = "中分類" Or width = "小分類" Then

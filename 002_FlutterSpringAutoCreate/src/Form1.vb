@@ -186,10 +186,10 @@ Public Class Form1
                     ' per-sheet limit. For example, last index 119 on a table sheet reads 120
                     ' rows, not 400.
                     Dim row_last As Integer = IIf(シートの列の最大 > sheets.LastRowNum + 1, sheets.LastRowNum + 1, シートの列の最大)
-                    ' Bounds are 0..row_last and 0..17. Values are stored at (i + 1, colIDX + 1),
-                    ' so indexes match Excel's 1-based row and column numbers, and row 0 and
-                    ' column 0 stay empty.
-                    ReDim sheetValues(row_last, 17)
+                    ' Bounds are 0..row_last + 1 and 0..17. Values are stored at (i + 1, colIDX + 1),
+                    ' so indexes match Excel's 1-based row and column numbers, and row 0, column 0
+                    ' and the row after the last stay empty (the item scans stop on that empty row).
+                    ReDim sheetValues(row_last + 1, 17)
                     For i = 0 To row_last - 1
                         row = sheets.GetRow(i)
                         If row IsNot Nothing Then

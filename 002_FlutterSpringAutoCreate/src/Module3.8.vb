@@ -110,7 +110,7 @@ Public Class TemplateなどOtaasuke
                 hinagata変換_menu_html(4, 1) = "■{URL_SUFFIX}■"
                 hinagata変換_menu_html(5, 1) = "■{TITLE_KANRI}■"
                 hinagata変換_menu_html(6, 1) = "■{TITLE_TOROKU}■"
-                hinagata変換_menu_html(7, 1) = "■{TITLE_IKKATU_TOROKU}}■"
+                hinagata変換_menu_html(7, 1) = "■{TITLE_IKKATU_TOROKU}■"
                 hinagata変換_menu_html(8, 1) = "■{TITLE_ICHIRAN}■"
                 hinagata変換_menu_html(9, 1) = "■{TITLE_IUP}■"
 
@@ -1692,7 +1692,7 @@ Public Class TemplateなどOtaasuke
         Call フォルダ指定File出力("\作成先フォルダ\" &
                                   "flutter-spring-mireno" &
                                   "\src\main\java\com\mireno\demo" &
-                                  "\Service",
+                                  "\service",
                                   "DbElementsService.java",
                                   DbElementsService)
 
@@ -1722,7 +1722,7 @@ Public Class TemplateなどOtaasuke
         Call フォルダ指定File出力("\作成先フォルダ\" &
                                   "flutter-spring-mireno" &
                                   "\src\main\java\com\mireno\demo" &
-                                  "\Service\impl",
+                                  "\service\impl",
                                   "DbElementsServiceImpl.java",
                                   DbElementsServiceImpl)
     End Sub

@@ -146,7 +146,7 @@ Module Module4_Utils
         i = 10
         wk = 0
         Do Until Cells(i, 4) = ""
-            If Cells(i, 5) <> "" And Cells(i, 5) > wk Then
+            If Cells(i, 5) <> "" AndAlso Cells(i, 5) > wk Then
                 wk = Cells(i, 5)
             End If
             i = i + 1
@@ -177,7 +177,7 @@ Module Module4_Utils
         i = 10
         wk = 0
         Do Until Cells(i, 4) = ""
-            If Cells(i, 5) <> "" And Cells(i, 5) > wk Then
+            If Cells(i, 5) <> "" AndAlso Cells(i, 5) > wk Then
                 wk = Cells(i, 5)
             End If
             i = i + 1
