@@ -774,7 +774,7 @@ Public Class Service作成
 
         ElseIf エレメント名(2) = "小分類" Then
 
-            buf(2, 1) = "■{keyId}■": buf(2, 2) = テーブル内DbElement達マップ.Item("■{SmlTbl}■")
+            buf(2, 1) = "■{keyId}■": buf(2, 2) = テーブル内DbElement達マップ.Item("■{smlKeyId}■")
             buf(3, 1) = "■{Tbl}■": buf(3, 2) = DbElement達チェック.Item("■{SmlTbl}■")
             buf(4, 1) = "■{tbl}■": buf(4, 2) = DbElement達チェック.Item("■{smlTbl}■")
 
