@@ -241,17 +241,7 @@ Namespace Global.Microsoft.Office.Interop.Excel
         End Property
 
         ''' <summary>入力したときと同じく、数字に読める文字は数値として、空文字は空セルとして入る。</summary>
-        Public Property Value As Object
-            Get
-                Dim c As ICell = セル(False)
-                If c Is Nothing Then Return Nothing
-                Select Case If(c.CellType = CellType.Formula, c.CachedFormulaResultType, c.CellType)
-                    Case CellType.Numeric : Return c.NumericCellValue
-                    Case CellType.Boolean : Return c.BooleanCellValue
-                    Case CellType.String : Return c.StringCellValue
-                    Case Else : Return Nothing
-                End Select
-            End Get
+        Public WriteOnly Property Value As Object
             Set(ByVal v As Object)
                 Dim c As ICell = セル(True)
                 Dim 数値 As Double
@@ -314,10 +304,7 @@ Namespace Global.Microsoft.Office.Interop.Excel
         End Sub
 
         ''' <summary>xlColorIndexNone で塗りなし、それ以外はパレット番号の色でべた塗り。</summary>
-        Public Property ColorIndex As Object
-            Get
-                Return 範囲.塗りの色
-            End Get
+        Public WriteOnly Property ColorIndex As Object
             Set(ByVal v As Object)
                 If CInt(v) = XlColorIndex.xlColorIndexNone Then
                     範囲.塗りつぶし(IndexedColors.Automatic.Index, FillPattern.NoFill)
@@ -327,12 +314,9 @@ Namespace Global.Microsoft.Office.Interop.Excel
             End Set
         End Property
 
-        Public Property Pattern As Object
-            Get
-                Return If(範囲.塗りの色 = IndexedColors.Automatic.Index, XlPattern.xlPatternNone, XlPattern.xlPatternSolid)
-            End Get
+        Public WriteOnly Property Pattern As Object
             Set(ByVal v As Object)
-                If CInt(v) = XlPattern.xlPatternSolid Then 範囲.塗りつぶし(CShort(ColorIndex), FillPattern.SolidForeground)
+                If CInt(v) = XlPattern.xlPatternSolid Then 範囲.塗りつぶし(範囲.塗りの色, FillPattern.SolidForeground)
             End Set
         End Property
     End Class
