@@ -245,6 +245,7 @@ Namespace Global.Microsoft.Office.Interop.Excel
             Set(ByVal v As Object)
                 Dim c As ICell = セル(True)
                 Dim 数値 As Double
+                c.SetBlank()   ' 元の内容は、共有文字列でもインライン文字列でも消してから入れる
                 If v Is Nothing OrElse CStr(v) = "" Then
                     c.SetBlank()
                 ElseIf TypeOf v Is String AndAlso Double.TryParse(CStr(v), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, 数値) Then
