@@ -8,10 +8,10 @@ Public Class ExcelジョブTests
         End Using
     End Function
 
-    ''' <summary>コピーしたブックのセルを書き換える（行・列は 1 から、Nothing で空セル）。</summary>
-    Private Shared Sub 書き換え(パス As String, シート名 As String, ParamArray 値達()() As Object)
+    ''' <summary>コピーしたブックのセルを書き換える（行・列は 1 から、Nothing で空セル、無いシートは作る）。</summary>
+    Friend Shared Sub 書き換え(パス As String, シート名 As String, ParamArray 値達()() As Object)
         Dim wb = ブックを開く(パス)
-        Dim s = wb.GetSheet(シート名)
+        Dim s = If(wb.GetSheet(シート名), wb.CreateSheet(シート名))
         For Each v In 値達
             Dim r = If(s.GetRow(v(0) - 1), s.CreateRow(v(0) - 1))
             Dim c = If(r.GetCell(v(1) - 1), r.CreateCell(v(1) - 1))
@@ -112,8 +112,8 @@ Public Class ExcelジョブTests
     <Fact>
     Public Sub テーブル定義入力確認でシートの誤りを行と列つきで報告する()
         Using 操作 As New 画面操作
-            ' USER テーブル、DBMS 違い、PK の抜け、シーケンス2つ、テーブルID と同じ項目ID。
-            書き換え(操作.ブック, "注文", {1, 3, "user"}, {3, 5, "Oracle"}, {11, 5, "3"},
+            ' USER テーブル、DBMS 違い、PK の抜け（10 以上と数字でないものも）、シーケンス2つ、テーブルID と同じ項目ID。
+            書き換え(操作.ブック, "注文", {1, 3, "user"}, {3, 5, "Oracle"}, {11, 5, "9"}, {12, 5, "10"}, {13, 5, "x"},
                      {10, 10, "シーケンス(A+数字)"}, {11, 10, "シーケンス(A+数字)"}, {12, 4, "product"})
             操作.ファイル検索()
             操作.画面.SheetNameCmb.SelectedItem = "注文"
@@ -126,9 +126,12 @@ Public Class ExcelジョブTests
             Assert.Contains("エラー：「注文」シート1行3列：『USER』テーブルはログイン管理のために固定的に使用しているので登録禁止です。", ログ)
             Assert.Contains("ワーニング：「注文」シート3行5列：DBMSに""MySQL""を設定してください。", ログ)
             Assert.Contains("エラー：「注文」シート：PK列に「2」が指定されていません。", ログ)
+            Assert.Contains("エラー：「注文」シート：PK列に「8」が指定されていません。", ログ)
+            Assert.Contains("エラー：「注文」シート13行5列：PK列を指定する時は、数字を指定してください｡入力された値 = x", ログ)
             Assert.Contains("エラー：「注文」シート11行10列：シーケンスは１テーブル１つのみ指定して下さい。", ログ)
             Assert.DoesNotContain("エラー：「注文」シート10行10列：シーケンスは", ログ)
             Assert.Contains("は商品情報シートのテーブルIDとして使用されています。", ログ)
+            Assert.Contains("///---チェック終了しました。---///", ログ)
         End Using
     End Sub
 

@@ -757,9 +757,9 @@ Public Class Form1
             'PK列（ENTITYクラスのData型と mapperの<ID column=""を生成するためのPK順）の指定がない
             tableKeyNum = 0
             For shtnRow = 10 To shtnMaxRow
-                If (cells(shtnRow, 5).Text.ToString) <> "" Then
-                    If (cells(shtnRow, 5).Text.ToString) > tableKeyNum Then
-                        tableKeyNum = cells(shtnRow, 5).Text.ToString
+                If IsNumeric(cells(shtnRow, 5).Text.ToString) Then
+                    If CInt(cells(shtnRow, 5).Text.ToString) > tableKeyNum Then
+                        tableKeyNum = CInt(cells(shtnRow, 5).Text.ToString)
                     End If
                 End If
             Next shtnRow
@@ -774,7 +774,7 @@ Public Class Form1
                 ReDim pkarray(tableKeyNum)
 
                 For shtnRow = 10 To shtnMaxRow
-                    If cells(shtnRow, 5).Text.ToString <> "" Then
+                    If IsNumeric(cells(shtnRow, 5).Text.ToString) Then
                         If pkarray(cells(shtnRow, 5).Text.ToString) = "" Then
                             pkarray(cells(shtnRow, 5).Text.ToString) = LCase(cells(shtnRow, 4).Text.ToString)
                         Else
@@ -800,11 +800,11 @@ Public Class Form1
                 If (cells(shtnRow, 14).Text.ToString) <> "" Then
                     maruSerchFlg = True
                     If (cells(shtnRow, 15).Text.ToString) = "" Then
-                        Call MsgAndFileOnCells(SheetName, cells(10, 15), "検索項目一致条件を指定してください。",
+                        Call MsgAndFileOnCells(SheetName, cells(shtnRow, 15), "検索項目一致条件を指定してください。",
                                       sw, MessageBoxIcon.Error)
                     End If
                 ElseIf (cells(shtnRow, 15).Text.ToString) <> "" Then
-                    Call MsgAndFileOnCells(SheetName, cells(10, 15), "検索項目一致条件を指定したときは検索項目順を指定してください。",
+                    Call MsgAndFileOnCells(SheetName, cells(shtnRow, 15), "検索項目一致条件を指定したときは検索項目順を指定してください。",
                                   sw, MessageBoxIcon.Error)
                 End If
             Next shtnRow
@@ -898,16 +898,16 @@ Public Class Form1
                     End If
                     If Strings.Left(UCase(Trim(c1(Target.Row, 7).Text.ToString)), Len("VARCHAR")) = "VARCHAR" Or Strings.Left(UCase(Trim(c1(Target.Row, 7).Text.ToString)), Len("CHAR")) = "CHAR" Then
                         If Strings.Left(UCase(Trim(c1(Target.Row, 7).Text.ToString)), Len("VARCHAR")) = "VARCHAR" Then
-                            If Len(UCase(Trim(c1(Target.Row, 7).Text.ToString))) - (Len("VARCHAR(") + 1) - 1 < 1 Then
+                            If Len(UCase(Trim(c1(Target.Row, 7).Text.ToString))) - Len("VARCHAR(") - 1 < 1 Then
                                 Call MsgAndFileOnCells(SheetName, c1(Target.Row, 7), "「項目チェック内容」にシーケンスを指定したときは「属性」にVARCHARまたは、CHARのサイズ指定してください。", sw, MessageBoxIcon.Error)
-                            ElseIf Not (IsNumeric(Mid(UCase(Trim(c1(Target.Row, 7).Text.ToString)), Len("VARCHAR(") + 1, Len(UCase(Trim(c1(Target.Row, 7).Text.ToString))) - (Len("VARCHAR(") + 1) - 1))) Then
+                            ElseIf Not (IsNumeric(Mid(UCase(Trim(c1(Target.Row, 7).Text.ToString)), Len("VARCHAR(") + 1, Len(UCase(Trim(c1(Target.Row, 7).Text.ToString))) - Len("VARCHAR(") - 1))) Then
                                 Call MsgAndFileOnCells(SheetName, c1(Target.Row, 7), "「項目チェック内容」にシーケンスを指定したときは「属性」にVARCHARまたは、CHARのサイズ指定してください。", sw, MessageBoxIcon.Error)
                             End If
                         End If
                         If Strings.Left(UCase(Trim(c1(Target.Row, 7).Text.ToString)), Len("CHAR")) = "CHAR" Then
-                            If Len(UCase(Trim(c1(Target.Row, 7).Text.ToString))) - (Len("CHAR(") + 1) - 1 < 1 Then
+                            If Len(UCase(Trim(c1(Target.Row, 7).Text.ToString))) - Len("CHAR(") - 1 < 1 Then
                                 Call MsgAndFileOnCells(SheetName, c1(Target.Row, 7), "「項目チェック内容」にシーケンスを指定したときは「属性」にVARCHARまたは、CHARのサイズ指定してください。", sw, MessageBoxIcon.Error)
-                            ElseIf Not (IsNumeric(Mid(UCase(Trim(c1(Target.Row, 7).Text.ToString)), Len("CHAR(") + 1, Len(UCase(Trim(c1(Target.Row, 7).Text.ToString))) - (Len("CHAR(") + 1) - 1))) Then
+                            ElseIf Not (IsNumeric(Mid(UCase(Trim(c1(Target.Row, 7).Text.ToString)), Len("CHAR(") + 1, Len(UCase(Trim(c1(Target.Row, 7).Text.ToString))) - Len("CHAR(") - 1))) Then
                                 Call MsgAndFileOnCells(SheetName, c1(Target.Row, 7), "「項目チェック内容」にシーケンスを指定したときは「属性」にVARCHARまたは、CHARのサイズ指定してください。", sw, MessageBoxIcon.Error)
                             End If
                         End If
@@ -1026,7 +1026,7 @@ Public Class Form1
                 ' A PK row may not use these check kinds.
                 If c1(Target.Row, 5).Text.ToString <> "" And
                            (Strings.Left(UCase(Trim(c1(Target.Row, 10).Text.ToString)), Len("自動作成パスワード")) = "自動作成パスワード" Or
-                            Strings.Left(UCase(Trim(c1(Target.Row, 10).Text.ToString)), Len("年月日[yyyy/mm/dd]")) = "年月日[yyyy/mm/dd]" Or
+                            Strings.Left(UCase(Trim(c1(Target.Row, 10).Text.ToString)), Len("年月日[yyyy/mm/dd]")) = UCase("年月日[yyyy/mm/dd]") Or
                             Strings.Left(UCase(Trim(c1(Target.Row, 10).Text.ToString)), Len("メールアドレスの書式")) = "メールアドレスの書式" Or
                             Strings.Left(UCase(Trim(c1(Target.Row, 10).Text.ToString)), Len("画像")) = "画像" Or
                             Strings.Left(UCase(Trim(c1(Target.Row, 10).Text.ToString)), Len("ファイル")) = "ファイル" Or
