@@ -1,7 +1,8 @@
 Public Class DbElementsマップ作成
 
     ''' <summary>
-    ''' Returns column 3 of the first row on a table sheet whose column 4 matches the item ID.
+    ''' Returns column 3 of the first row on a table sheet whose column 4 matches the item ID. Both
+    ''' IDs come camel-cased from the callers, so the cells are camel-cased before comparing.
     ''' Returns "" when no sheet or row matches.
     ''' </summary>
     Private Function DbElementsマップ作成サブ(ByRef テーブルID, ByRef 分類名の項目ID)
@@ -16,7 +17,7 @@ Public Class DbElementsマップ作成
                 Dim sName As String
                 sName = CellsOnIDX(i, 1, 3)
 
-                If Trim(LCase(sName)) = テーブルID Then
+                If キャメル変換(sName) = テーブルID Then
                     Dim row
                     Dim sID As String
 
@@ -25,7 +26,7 @@ Public Class DbElementsマップ作成
                     ' blank row in that column hides every row below it.
                     Do While CellsOnIDX(i, row, 4) <> ""
                         sID = CellsOnIDX(i, row, 4)
-                        If Trim(LCase(sID)) = 分類名の項目ID Then
+                        If キャメル変換(sID) = 分類名の項目ID Then
                             DbElementsマップ作成サブ = Trim(LCase(CellsOnIDX(i, row, 3)))
                             ' Exit For leaves both the row loop and the sheet loop, so the first
                             ' match wins.

@@ -80,11 +80,12 @@ Public Class DDL文作成Otaasuke
                 Next j
 
                 ' Keys "`id`,`seq`," become "PRIMARY KEY  (`id`,`seq`)"; with no key, the last
-                ' column's comma and line break are cut so the list closes.
+                ' column's comma and line break are cut so the list closes. With no column either,
+                ' the table is left out below.
                 If 主キー <> "" Then
                     主キー = "  PRIMARY KEY  (" & Left(主キー, Len(主キー) - Len(",")) & ")" & vbCrLf
                     項目定義 = 項目定義 & 主キー
-                Else
+                ElseIf 項目定義 <> "" Then
                     項目定義 = Left(項目定義, Len(項目定義) - Len("," & vbCrLf)) & vbCrLf
                 End If
 

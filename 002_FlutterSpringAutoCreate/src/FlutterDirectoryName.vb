@@ -204,7 +204,7 @@ Public Class FlutterDetailView作成
         maxCntrl = 0
         Do Until Cells(idxW行, 4) = ""
             If Cells(idxW行, 5) <> "" AndAlso Cells(idxW行, 5) > maxCntrl Then
-                maxCntrl = Cells(idxW行, 5)
+                maxCntrl = CInt(Cells(idxW行, 5))
             End If
             idxW行 = idxW行 + 1
         Loop

@@ -60,8 +60,8 @@ Public Class FlutterListView作成
         ' The joined strings are trimmed and wrapped only when at least one search controller
         ' exists. Otherwise both argument strings stay empty.
         If C_TextFormField用ControllerForSrchCnt <> 0 Then
-            tfcArgsFromSrchStr = Left(tfcArgsFromSrchStr, Len(tfcArgsFromSrchStr) - Len(","))
-            tfcArgsForSrchStr = Left(tfcArgsForSrchStr, Len(tfcArgsForSrchStr) - Len(","))
+            tfcArgsFromSrchStr = Left(tfcArgsFromSrchStr, Len(tfcArgsFromSrchStr) - Len("," & vbCrLf))
+            tfcArgsForSrchStr = Left(tfcArgsForSrchStr, Len(tfcArgsForSrchStr) - Len("," & vbCrLf))
 
             Dim hinagataAffairsForSrchFlutterLSSet(4, 2) As Object
             hinagataAffairsForSrchFlutterLSSet(1, 1) = "■{PRG_NAME}■"

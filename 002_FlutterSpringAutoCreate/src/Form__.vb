@@ -470,7 +470,7 @@ Public Class Form作成
                         End If
                     ElseIf Left(Cells(項目行数, 10), Len("検索チェックボックス")) = "検索チェックボックス" Then
                         ary(10, 1) = "■{ELEMENTS_CODE}■"
-                        ary(10, 2) = IIf(UBound(変換後項目間隔) = 1, 変換後項目間隔(1), "")
+                        ary(10, 2) = If(Cells(項目行数, 9) <> "" AndAlso UBound(変換後項目間隔) = 1, 変換後項目間隔(1), "")
                         A03_02_EntityItmsWK = 先頭以外に改行付加(A03_02_EntityItmsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "03_01_04_EntityItm検索チェックボックス部品.txt", ary) & vbCrLf
                     Else
                         If Trim(Left(UCase(Cells(項目行数, 7)), 6)) = "BIGINT" Then

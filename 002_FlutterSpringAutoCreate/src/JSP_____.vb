@@ -197,7 +197,7 @@ Public Class JSP項目値作成
             ' Only AV and DV screens take a label override from column 5 of the indent data. The
             ' default is the field's Japanese name.
             If KBN = "AV" Or KBN = "DV" Then
-                If C_TDインデントデータ(j, 5) <> "" Then
+                If j <= UBound(C_TDインデントデータ) AndAlso C_TDインデントデータ(j, 5) <> "" Then
                     wk_title2 = C_TDインデントデータ(j, 5)
                 End If
             End If

@@ -147,7 +147,7 @@ Module Module4_Utils
         wk = 0
         Do Until Cells(i, 4) = ""
             If Cells(i, 5) <> "" AndAlso Cells(i, 5) > wk Then
-                wk = Cells(i, 5)
+                wk = CInt(Cells(i, 5))
             End If
             i = i + 1
         Loop
@@ -165,7 +165,7 @@ Module Module4_Utils
         For j = 1 To UBound(arr)
             wkStr = wkStr & "_" & 値のエリア名 & "['" & arr(j) & "']"
         Next
-        主キー列作成 = Microsoft.VisualBasic.Right(wkStr, Len(wkStr) - Len(" _"))
+        主キー列作成 = Mid(wkStr, Len("_") + 1)
     End Function
 
 
@@ -178,7 +178,7 @@ Module Module4_Utils
         wk = 0
         Do Until Cells(i, 4) = ""
             If Cells(i, 5) <> "" AndAlso Cells(i, 5) > wk Then
-                wk = Cells(i, 5)
+                wk = CInt(Cells(i, 5))
             End If
             i = i + 1
         Loop
@@ -648,23 +648,23 @@ Module Module4_Utils
                         ' In insert mode a sequence column is taken from a local variable instead
                         ' of a getter.
                         If Left(Cells(i, 10), 5) = "シーケンス" Then
-                            wkGAKUSEINO = wkGAKUSEINO & 文字列変換("■{item_name}■ + ""~""", wk三次元Dim)
+                            wkGAKUSEINO = wkGAKUSEINO & 文字列変換("■{item_name}■ + ""~"" + ", wk三次元Dim)
                         Else
-                            wkGAKUSEINO = wkGAKUSEINO & 文字列変換("■{prg_name}■1.get■{Item_name}■() + ""~""", wk三次元Dim)
+                            wkGAKUSEINO = wkGAKUSEINO & 文字列変換("■{prg_name}■1.get■{Item_name}■() + ""~"" + ", wk三次元Dim)
                         End If
                     ElseIf mode = "upd_do" Then
-                        wkGAKUSEINO = wkGAKUSEINO & 文字列変換("■{prg_name}■Form.get■{Item_name}■() + ""~""", wk三次元Dim)
+                        wkGAKUSEINO = wkGAKUSEINO & 文字列変換("■{prg_name}■Form.get■{Item_name}■() + ""~"" + ", wk三次元Dim)
                     ElseIf mode = "updList_do" Then
-                        wkGAKUSEINO = wkGAKUSEINO & 文字列変換("■{prg_name}■.get■{Item_name}■() + ""~""", wk三次元Dim)
+                        wkGAKUSEINO = wkGAKUSEINO & 文字列変換("■{prg_name}■.get■{Item_name}■() + ""~"" + ", wk三次元Dim)
                     ElseIf mode = "del_do" Then
-                        wkGAKUSEINO = wkGAKUSEINO & 文字列変換("■{item_name}■ + ""~""", wk三次元Dim)
+                        wkGAKUSEINO = wkGAKUSEINO & 文字列変換("■{item_name}■ + ""~"" + ", wk三次元Dim)
                     End If
                 End If
                 i = i + 1
             Loop
         Next
         If Len(wkGAKUSEINO) > 1 Then
-            wkGAKUSEINO = Left(wkGAKUSEINO, Len(wkGAKUSEINO) - Len(" + ""~"""))
+            wkGAKUSEINO = Left(wkGAKUSEINO, Len(wkGAKUSEINO) - Len(" + ""~"" + "))
         End If
         Return wkGAKUSEINO
 

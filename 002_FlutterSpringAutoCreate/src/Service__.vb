@@ -308,9 +308,9 @@ Public Class Service作成
                     ' This builds a Java string expression that labels each key value with its
                     ' column 3 name, for the ■{PkeysJpn}■ placeholder of the key check block.
                     registerForInsUpdListFormItmArgsWK3 = registerForInsUpdListFormItmArgsWK3 & 文字列変換("""『■{ItmJpnName}■』="" + ■{prg_name}■Upload.get■{Item_name}■() + "","" + ", buf)
-                    ' Each key adds a getter on ■{prg_name}■1 followed by + "~"; the tail after
+                    ' Each key adds a getter on ■{prg_name}■1 followed by + "~" +; the tail after
                     ' the last key is cut after the loop.
-                    rirekiItmLinesWk = rirekiItmLinesWk & 文字列変換("■{prg_name}■1.get■{Item_name}■() + ""~""", buf)
+                    rirekiItmLinesWk = rirekiItmLinesWk & 文字列変換("■{prg_name}■1.get■{Item_name}■() + ""~"" + ", buf)
 
                 End If
                 i = i + 1
@@ -318,10 +318,10 @@ Public Class Service作成
         Next j
 
         ' rirekiItmLinesWk stays Empty when there are no key columns. Len of Empty is 0, so the
-        ' guard skips the trim. Otherwise the trim cuts the six characters of the final ` + "~"`
+        ' guard skips the trim. Otherwise the trim cuts the nine characters of the final ` + "~" + `
         ' after the last key.
         If Len(rirekiItmLinesWk) > 1 Then
-            rirekiItmLinesWk = Left(rirekiItmLinesWk, Len(rirekiItmLinesWk) - Len(" + ""~"""))
+            rirekiItmLinesWk = Left(rirekiItmLinesWk, Len(rirekiItmLinesWk) - Len(" + ""~"" + "))
         End If
 
 

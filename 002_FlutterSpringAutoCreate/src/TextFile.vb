@@ -140,6 +140,9 @@ ErrTrap:
                 k += 1
             ElseIf j < &H800 Then 'ヨーロッパ言語圏
                 k += 2
+            ElseIf j >= &HD800 And j < &HDC00 And i < Len(s) Then 'サロゲートペアは2文字で4バイト
+                k += 4
+                i += 1
             ElseIf j < &H10000 Then 'それ以降
                 k += 3
             End If
@@ -165,6 +168,15 @@ ErrTrap:
                 by(Len1) = &HC0 Or (j And &H7C0) \ &H40
                 by(Len1 + 1) = &H80 Or (j And &H3F)
                 Len1 += 2
+            ElseIf j >= &HD800 And j < &HDC00 And i < Len(s) Then 'サロゲートペアは2文字で4バイト
+                ' Four-byte form of the pair's code point: 3, 6, 6 and 6 bits; U+20BB7 gives F0 A0 AE B7.
+                j = &H10000 + (j - &HD800) * &H400 + (AscW(Mid(s, i + 1, 1)) And &H3FF)
+                by(Len1) = &HF0 Or j \ &H40000
+                by(Len1 + 1) = &H80 Or (j \ &H1000) And &H3F
+                by(Len1 + 2) = &H80 Or (j \ &H40) And &H3F
+                by(Len1 + 3) = &H80 Or (j And &H3F)
+                Len1 += 4
+                i += 1
             ElseIf j < &H10000 Then 'それ以降
                 ' Three-byte form: 4, 6 and 6 bits; あ (&H3042) gives E3 81 82.
                 by(Len1) = &HE0 Or (j And &HF000&) \ &H1000&

@@ -250,8 +250,8 @@ Public Class ListViewとActionStrView作成
         ' Rows are scanned from row 10 down until column 4 is blank. Column 5 holds an optional
         ' position number, and the largest one sizes taffy.
         Do While Cells(KEY1, 4) <> ""
-            If (Cells(KEY1, 5) <> "") And Cells(KEY1, 5) > cells年月 Then
-                cells年月 = Cells(KEY1, 5)
+            If (Cells(KEY1, 5) <> "") AndAlso Cells(KEY1, 5) > cells年月 Then
+                cells年月 = CInt(Cells(KEY1, 5))
             End If
             KEY1 = KEY1 + 1
         Loop
