@@ -290,13 +290,13 @@ Public Class TemplateなどOtaasuke
         Dim hinagata変換_DbElementsController(100, 2) As Object
         Dim hinagata変換_midTbl(100, 2) As Object
         Dim wk_midtables As Object
-        Dim wk_findNoBlks As Object
-        Dim wkLrgFindNoBlks As Object
-        Dim wk_hinagataUtils As Object
+        Dim wk_AutowiredRepositorys As Object
+        Dim wk_DbElementsGets_01_03s As Object
+        Dim wk_DbElementsGets_01_03 As Object
         Dim wk_MidKeyVal As Object
         Dim wk_SmlKeyVal As Object
-        Dim wk_Lrgkbn As Object
-        Dim wk_lrgTbl As Object
+        Dim wk_DbElementsGets_01_04s As Object
+        Dim wk_DbElementsGets_01_04 As Object
         Dim wk_MidKeyVal2 As Object
         Dim wk_SmlKeyVal2 As Object
         Dim DbElementsController As Object
@@ -305,17 +305,17 @@ Public Class TemplateなどOtaasuke
         Dim wkOpned As Object
         Dim wkSmlOpned As Object
         Dim wk_Opned As Object
-        Dim mstplcurkbn As Object
-        Dim wk_mstplcurkbn As Object
+        Dim wkOpenKbnItem As Object
+        Dim wkSmlOpenKbnItem As Object
 
         wk_midtables = ""
-        wk_findNoBlks = ""
-        wkLrgFindNoBlks = ""
-        wk_hinagataUtils = ""
+        wk_AutowiredRepositorys = ""
+        wk_DbElementsGets_01_03s = ""
+        wk_DbElementsGets_01_03 = ""
         wk_MidKeyVal = ""
         wk_SmlKeyVal = ""
-        wk_Lrgkbn = ""
-        wk_lrgTbl = ""
+        wk_DbElementsGets_01_04s = ""
+        wk_DbElementsGets_01_04 = ""
         wk_MidKeyVal2 = ""
         wk_SmlKeyVal2 = ""
         DbElementsController = ""
@@ -323,8 +323,8 @@ Public Class TemplateなどOtaasuke
         wk_Opned = ""
         wkOpned = ""
         wkSmlOpned = ""
-        mstplcurkbn = ""
-        wk_mstplcurkbn = ""
+        wkOpenKbnItem = ""
+        wkSmlOpenKbnItem = ""
 
         cont = 0
 
@@ -338,10 +338,10 @@ Public Class TemplateなどOtaasuke
             If CellsOnIDX(コード一覧表IDX, i, 7) <> "" Then
                 If CellsOnIDX(コード一覧表IDX, i, 2) <> "" Then
                     '########################################
-                    wk_hinagataUtils = ""
+                    wk_DbElementsGets_01_03 = ""
                     wk_MidKeyVal = ""
                     wk_SmlKeyVal = ""
-                    wk_lrgTbl = ""
+                    wk_DbElementsGets_01_04 = ""
                     wk_MidKeyVal2 = ""
                     wk_SmlKeyVal2 = ""
                     ' Renders the group collected so far before this header row starts filling a
@@ -360,9 +360,9 @@ Public Class TemplateなどOtaasuke
                         ' be filtered here.
                         If wkOpned = "あり" Then
                             ' Slot 25 holds the open-flag item for the mid fragment. The small
-                            ' fragment below replaces it with wk_mstplcurkbn, so the mid renders
+                            ' fragment below replaces it with wkSmlOpenKbnItem, so the mid renders
                             ' must come before the small ones.
-                            hinagata変換_DbElementsController(25, 2) = mstplcurkbn
+                            hinagata変換_DbElementsController(25, 2) = wkOpenKbnItem
 
                             hinagata変換_DbElementsController(17, 2) = "map"
                             ' The mid fragment is rendered for every group depth, 大分類 included.
@@ -398,7 +398,7 @@ Public Class TemplateなどOtaasuke
 
                         If wkKbn = "小分類" Then
                             If wkSmlOpned = "あり" Then
-                                hinagata変換_DbElementsController(25, 2) = wk_mstplcurkbn
+                                hinagata変換_DbElementsController(25, 2) = wkSmlOpenKbnItem
 
                                 hinagata変換_DbElementsController(17, 2) = "map"
                                 wk_SmlKeyVal =
@@ -449,53 +449,53 @@ Public Class TemplateなどOtaasuke
                         hinagata変換_DbElementsController(19, 2) =
                                 wk_SmlKeyVal2
                         ' The deepest kind reached picks the Gets templates. A 大分類 group renders
-                        ' only the 01_04 part, so wkLrgFindNoBlks gains just a blank line for it.
+                        ' only the 01_04 part, so wk_DbElementsGets_01_03s gains just a blank line for it.
                         ' 中分類 and deeper render both the 01_03 and the 01_04 parts. Any kind other
                         ' than 大分類 or 中分類 takes the LrgMidSml branch.
                         If wkKbn = "大分類" Then
-                            wk_lrgTbl =
+                            wk_DbElementsGets_01_04 =
                                 hinagataグループ名指定のhinagata変換(
                                         hinagataControllerAdminComm,
                                         "01_04_00_DbElementsGets_Lrg部品.txt",
                                         hinagata変換_DbElementsController)
                         ElseIf wkKbn = "中分類" Then
-                            wk_hinagataUtils =
+                            wk_DbElementsGets_01_03 =
                                 hinagataグループ名指定のhinagata変換(
                                     hinagataControllerAdminComm,
                                     "01_03_00_DbElementsGets_LrgMid部品.txt",
                                     hinagata変換_DbElementsController)
-                            wk_lrgTbl =
+                            wk_DbElementsGets_01_04 =
                                          hinagataグループ名指定のhinagata変換(
                                          hinagataControllerAdminComm,
                                          "01_04_00_DbElementsGets_LrgMid部品.txt",
                                          hinagata変換_DbElementsController)
                         Else
-                            wk_hinagataUtils =
+                            wk_DbElementsGets_01_03 =
                                 hinagataグループ名指定のhinagata変換(
                                     hinagataControllerAdminComm,
                                     "01_03_00_DbElementsGets_LrgMidSml部品.txt",
                                     hinagata変換_DbElementsController)
-                            wk_lrgTbl =
+                            wk_DbElementsGets_01_04 =
                                          hinagataグループ名指定のhinagata変換(
                                          hinagataControllerAdminComm,
                                          "01_04_00_DbElementsGets_LrgMidSml部品.txt",
                                          hinagata変換_DbElementsController)
                         End If
 
-                        wkLrgFindNoBlks =
-                                    wkLrgFindNoBlks &
-                                    wk_hinagataUtils & vbCr & vbLf
-                        wk_Lrgkbn =
-                                   wk_Lrgkbn &
-                                   wk_lrgTbl & vbCr & vbLf
+                        wk_DbElementsGets_01_03s =
+                                    wk_DbElementsGets_01_03s &
+                                    wk_DbElementsGets_01_03 & vbCr & vbLf
+                        wk_DbElementsGets_01_04s =
+                                   wk_DbElementsGets_01_04s &
+                                   wk_DbElementsGets_01_04 & vbCr & vbLf
                     End If
                     ' Each group starts from a fresh table and cleared flags, so no slot leaks
-                    ' from one group into the next. mstplcurkbn and wk_mstplcurkbn are not
+                    ' from one group into the next. wkOpenKbnItem and wkSmlOpenKbnItem are not
                     ' cleared. They are only replaced when a table's open-flag result carries an
                     ' item after あり.
                     wkKbn = ""
-                    wk_hinagataUtils = ""
-                    wk_lrgTbl = ""
+                    wk_DbElementsGets_01_03 = ""
+                    wk_DbElementsGets_01_04 = ""
                     wkOpned = ""
                     wkSmlOpned = ""
                     hinagata変換_DbElementsController = New Object(100, 2) {}
@@ -525,8 +525,8 @@ Public Class TemplateなどOtaasuke
                                              hinagataControllerAdminComm,
                                              "01_01_PackageEntityRepository部品.txt",
                                              hinagata変換_midTbl) & vbCr & vbLf
-                    wk_findNoBlks =
-                                 wk_findNoBlks &
+                    wk_AutowiredRepositorys =
+                                 wk_AutowiredRepositorys &
                                   hinagataグループ名指定のhinagata変換(
                                              hinagataControllerAdminComm,
                                              "01_02_AutowiredRepository部品.txt",
@@ -614,7 +614,7 @@ Public Class TemplateなどOtaasuke
                                         Trim(LCase(CellsOnIDX(コード一覧表IDX, i, 8))), False))
                     wkOpned = Left(wk_Opned, 2)
                     If Len(wk_Opned) > 2 Then
-                        mstplcurkbn = Mid(wk_Opned, 3)
+                        wkOpenKbnItem = Mid(wk_Opned, 3)
                     End If
 
                     hinagata変換_DbElementsController(16, 1) =
@@ -682,7 +682,7 @@ Public Class TemplateなどOtaasuke
                        Trim(LCase(CellsOnIDX(コード一覧表IDX, i, 8))), False))
                     wkSmlOpned = Left(wk_Opned, 2)
                     If Len(wk_Opned) > 2 Then
-                        wk_mstplcurkbn = Mid(wk_Opned, 3)
+                        wkSmlOpenKbnItem = Mid(wk_Opned, 3)
                     End If
 
                     hinagata変換_DbElementsController(21, 1) =
@@ -724,7 +724,7 @@ Public Class TemplateなどOtaasuke
 
             hinagata変換_DbElementsController(25, 1) = "■{OpenKbnItem}■"
             If wkOpned = "あり" Then
-                hinagata変換_DbElementsController(25, 2) = mstplcurkbn
+                hinagata変換_DbElementsController(25, 2) = wkOpenKbnItem
 
                 hinagata変換_DbElementsController(17, 2) = "map"
                 wk_MidKeyVal =
@@ -757,7 +757,7 @@ Public Class TemplateなどOtaasuke
 
             If wkKbn = "小分類" Then
                 If wkSmlOpned = "あり" Then
-                    hinagata変換_DbElementsController(25, 2) = wk_mstplcurkbn
+                    hinagata変換_DbElementsController(25, 2) = wkSmlOpenKbnItem
 
                     hinagata変換_DbElementsController(17, 2) = "map"
                     wk_SmlKeyVal =
@@ -805,41 +805,41 @@ Public Class TemplateなどOtaasuke
                     wk_SmlKeyVal2
 
             If wkKbn = "大分類" Then
-                wk_lrgTbl =
+                wk_DbElementsGets_01_04 =
                                     hinagataグループ名指定のhinagata変換(
                                             hinagataControllerAdminComm,
                                             "01_04_00_DbElementsGets_Lrg部品.txt",
                                             hinagata変換_DbElementsController)
             ElseIf wkKbn = "中分類" Then
-                wk_hinagataUtils =
+                wk_DbElementsGets_01_03 =
                     hinagataグループ名指定のhinagata変換(
                         hinagataControllerAdminComm,
                         "01_03_00_DbElementsGets_LrgMid部品.txt",
                         hinagata変換_DbElementsController)
-                wk_lrgTbl =
+                wk_DbElementsGets_01_04 =
                                  hinagataグループ名指定のhinagata変換(
                                  hinagataControllerAdminComm,
                                  "01_04_00_DbElementsGets_LrgMid部品.txt",
                                  hinagata変換_DbElementsController)
             Else
-                wk_hinagataUtils =
+                wk_DbElementsGets_01_03 =
                     hinagataグループ名指定のhinagata変換(
                         hinagataControllerAdminComm,
                         "01_03_00_DbElementsGets_LrgMidSml部品.txt",
                         hinagata変換_DbElementsController)
-                wk_lrgTbl =
+                wk_DbElementsGets_01_04 =
                                  hinagataグループ名指定のhinagata変換(
                                  hinagataControllerAdminComm,
                                  "01_04_00_DbElementsGets_LrgMidSml部品.txt",
                                  hinagata変換_DbElementsController)
             End If
 
-            wkLrgFindNoBlks =
-                        wkLrgFindNoBlks &
-                        wk_hinagataUtils & vbCr & vbLf
-            wk_Lrgkbn =
-                       wk_Lrgkbn &
-                       wk_lrgTbl & vbCr & vbLf
+            wk_DbElementsGets_01_03s =
+                        wk_DbElementsGets_01_03s &
+                        wk_DbElementsGets_01_03 & vbCr & vbLf
+            wk_DbElementsGets_01_04s =
+                       wk_DbElementsGets_01_04s &
+                       wk_DbElementsGets_01_04 & vbCr & vbLf
         End If
 
         ' A fresh table holds only the four assembled sections. The same table fills the Comm,
@@ -848,15 +848,15 @@ Public Class TemplateなどOtaasuke
         hinagata変換_DbElementsController(1, 1) = "■{01_01_PackageEntityRepositorys}■"
         hinagata変換_DbElementsController(1, 2) = wk_midtables
         hinagata変換_DbElementsController(2, 1) = "■{01_02_AutowiredRepositorys}■"
-        hinagata変換_DbElementsController(2, 2) = wk_findNoBlks
+        hinagata変換_DbElementsController(2, 2) = wk_AutowiredRepositorys
         hinagata変換_DbElementsController(3, 1) =
             "■{01_03_00_DbElementsGets}■"
         hinagata変換_DbElementsController(3, 2) =
-            wkLrgFindNoBlks
+            wk_DbElementsGets_01_03s
         hinagata変換_DbElementsController(4, 1) =
             "■{01_04_00_DbElementsGets}■"
         hinagata変換_DbElementsController(4, 2) =
-            wk_Lrgkbn
+            wk_DbElementsGets_01_04s
 
         DbElementsController =
             hinagataグループ名指定のhinagata変換(
@@ -906,15 +906,15 @@ Public Class TemplateなどOtaasuke
         ' three levels, and isCheck fragments are rendered at each row.
         Dim cont As Integer
         Dim wk_isCheckLrg As Object = ""
-        Dim lrgTbl_DbElementsServiceImpl As Object = ""
+        Dim wk_GetDbEleArys_DbElementsService As Object = ""
         Dim wk_GetDbEleAryLrg_DbElementsService As Object = ""
         Dim DbElementsService As Object
         Dim DbElementsServiceImpl As Object
-        Dim wkPackageEntityRepository As Object
+        Dim wk_DbEleSmlPKs_DbElementsServiceImpl As Object
         Dim wk_PackageEntityRepositorys_DbElementsServiceImpl As Object
         Dim privateFinalRepositorys_DbElementsServiceImpl As Object
         Dim wk_isCheckLrg_DbElementsServiceImpl As Object
-        Dim wk_lrgTbl_DbElementsServiceImpl As Object
+        Dim wk_GetDbEleArys_DbElementsServiceImpl As Object
         Dim wk_GetDbEleAryLrg_DbElementsServiceImpl As Object
         Dim wk_LrgKeyVal As Object
         Dim wk_MidKeyVal As Object
@@ -925,17 +925,17 @@ Public Class TemplateなどOtaasuke
         Dim wkMidOpned As Object
         Dim wkSmlOpned As Object
         Dim wk_Opned As Object
-        Dim mstplcurkbn As Object
-        Dim mid_mstplcurkbn As Object
-        Dim sml_mstplcurkbn As Object
+        Dim wkOpenKbnItem As Object
+        Dim wkMidOpenKbnItem As Object
+        Dim wkSmlOpenKbnItem As Object
         Dim hinagata変換_DbElementsService(100, 2) As Object
         Dim hinagata変換_DbElementsServiceImpl(100, 2) As Object
 
-        wkPackageEntityRepository = ""
+        wk_DbEleSmlPKs_DbElementsServiceImpl = ""
         wk_PackageEntityRepositorys_DbElementsServiceImpl = ""
         privateFinalRepositorys_DbElementsServiceImpl = ""
         wk_isCheckLrg_DbElementsServiceImpl = ""
-        wk_lrgTbl_DbElementsServiceImpl = ""
+        wk_GetDbEleArys_DbElementsServiceImpl = ""
         wk_GetDbEleAryLrg_DbElementsServiceImpl = ""
         wk_LrgKeyVal = ""
         wk_MidKeyVal = ""
@@ -947,9 +947,9 @@ Public Class TemplateなどOtaasuke
         wkOpned = ""
         wkMidOpned = ""
         wkSmlOpned = ""
-        mstplcurkbn = ""
-        mid_mstplcurkbn = ""
-        sml_mstplcurkbn = ""
+        wkOpenKbnItem = ""
+        wkMidOpenKbnItem = ""
+        wkSmlOpenKbnItem = ""
 
         cont = 0
 
@@ -975,7 +975,7 @@ Public Class TemplateなどOtaasuke
                             ' table. Slot 37 is reassigned before each Ari render, so the order
                             ' large, then mid, then small must be kept.
                             If wkOpned = "あり" Then
-                                hinagata変換_DbElementsService(37, 2) = mstplcurkbn
+                                hinagata変換_DbElementsService(37, 2) = wkOpenKbnItem
                                 wk_LrgKeyVal =
                                     hinagataグループ名指定のhinagata変換(
                                         hinagataServiceImpl,
@@ -991,7 +991,7 @@ Public Class TemplateなどOtaasuke
                         End If
                         If wkKbn = "中分類" Or wkKbn = "小分類" Then
                             If wkMidOpned = "あり" Then
-                                hinagata変換_DbElementsService(37, 2) = mid_mstplcurkbn
+                                hinagata変換_DbElementsService(37, 2) = wkMidOpenKbnItem
                                 wk_MidKeyVal =
                                              hinagataグループ名指定のhinagata変換(
                                                  hinagataServiceImpl,
@@ -1007,7 +1007,7 @@ Public Class TemplateなどOtaasuke
                         End If
                         If wkKbn = "小分類" Then
                             If wkSmlOpned = "あり" Then
-                                hinagata変換_DbElementsService(37, 2) = sml_mstplcurkbn
+                                hinagata変換_DbElementsService(37, 2) = wkSmlOpenKbnItem
                                 wk_SmlKeyVal =
                                              hinagataグループ名指定のhinagata変換(
                                                  hinagataServiceImpl,
@@ -1092,15 +1092,15 @@ Public Class TemplateなどOtaasuke
                               "01_04_00_GetDbEleAryLrgMidSml部品.txt",
                               hinagata変換_DbElementsService) & vbCr & vbLf
                         End If
-                        ' lrgTbl_DbElementsServiceImpl collects the parts rendered from
+                        ' wk_GetDbEleArys_DbElementsService collects the parts rendered from
                         ' hinagataService, which fill ■{02_02_GetDbEleArys}■ of DbElementsService.
-                        ' wk_lrgTbl_DbElementsServiceImpl collects the hinagataServiceImpl parts
+                        ' wk_GetDbEleArys_DbElementsServiceImpl collects the hinagataServiceImpl parts
                         ' for the Impl.
-                        lrgTbl_DbElementsServiceImpl =
-                                lrgTbl_DbElementsServiceImpl &
+                        wk_GetDbEleArys_DbElementsService =
+                                wk_GetDbEleArys_DbElementsService &
                                 wk_GetDbEleAryLrg_DbElementsService
-                        wk_lrgTbl_DbElementsServiceImpl =
-                                wk_lrgTbl_DbElementsServiceImpl &
+                        wk_GetDbEleArys_DbElementsServiceImpl =
+                                wk_GetDbEleArys_DbElementsServiceImpl &
                                 wk_GetDbEleAryLrg_DbElementsServiceImpl
                     End If
                     ' Any row with both column 7 and column 2 filled opens a new group that counts
@@ -1128,8 +1128,8 @@ Public Class TemplateなどOtaasuke
                      UCase(Left(wk_camel, 1)) &
                      Mid(wk_camel, 2)
 
-                    wkPackageEntityRepository =
-                        wkPackageEntityRepository &
+                    wk_DbEleSmlPKs_DbElementsServiceImpl =
+                        wk_DbEleSmlPKs_DbElementsServiceImpl &
                             hinagataグループ名指定のhinagata変換(
                              hinagataServiceImpl,
                              "01_01_DbEleSmlPK部品.txt",
@@ -1234,7 +1234,7 @@ Public Class TemplateなどOtaasuke
                         Trim(LCase(CellsOnIDX(コード一覧表IDX, i, 8))), False))
                     wkOpned = Left(wk_Opned, 2)
                     If Len(wk_Opned) > 2 Then
-                        mstplcurkbn = Mid(wk_Opned, 3)
+                        wkOpenKbnItem = Mid(wk_Opned, 3)
                     End If
 
                     hinagata変換_DbElementsService(8, 1) =
@@ -1246,7 +1246,7 @@ Public Class TemplateなどOtaasuke
                     If wkOpned = "あり" Then
                         hinagata変換_DbElementsService(37, 1) =
                                     "■{OpenKbnItem}■"
-                        hinagata変換_DbElementsService(37, 2) = mstplcurkbn
+                        hinagata変換_DbElementsService(37, 2) = wkOpenKbnItem
                         hinagata変換_DbElementsService(8, 2) =
                                 hinagataグループ名指定のhinagata変換(
                                     hinagataServiceImpl,
@@ -1350,7 +1350,7 @@ Public Class TemplateなどOtaasuke
                             Trim(LCase(CellsOnIDX(コード一覧表IDX, i, 8))), False))
                         wkMidOpned = Left(wk_Opned, 2)
                         If Len(wk_Opned) > 2 Then
-                            mid_mstplcurkbn = Mid(wk_Opned, 3)
+                            wkMidOpenKbnItem = Mid(wk_Opned, 3)
                         End If
 
                         hinagata変換_DbElementsService(20, 1) =
@@ -1360,7 +1360,7 @@ Public Class TemplateなどOtaasuke
                         If wkMidOpned = "あり" Then
                             hinagata変換_DbElementsService(37, 1) =
                                         "■{OpenKbnItem}■"
-                            hinagata変換_DbElementsService(37, 2) = mid_mstplcurkbn
+                            hinagata変換_DbElementsService(37, 2) = wkMidOpenKbnItem
                             hinagata変換_DbElementsService(20, 2) =
                                 hinagataグループ名指定のhinagata変換(
                                         hinagataServiceImpl,
@@ -1490,7 +1490,7 @@ Public Class TemplateなどOtaasuke
                                  Trim(LCase(CellsOnIDX(コード一覧表IDX, i, 8))), False))
                             wkSmlOpned = Left(wk_Opned, 2)
                             If Len(wk_Opned) > 2 Then
-                                sml_mstplcurkbn = Mid(wk_Opned, 3)
+                                wkSmlOpenKbnItem = Mid(wk_Opned, 3)
                             End If
 
                             hinagata変換_DbElementsService(36, 1) =
@@ -1500,7 +1500,7 @@ Public Class TemplateなどOtaasuke
                             If wkSmlOpned = "あり" Then
                                 hinagata変換_DbElementsService(37, 1) =
                                             "■{OpenKbnItem}■"
-                                hinagata変換_DbElementsService(37, 2) = sml_mstplcurkbn
+                                hinagata変換_DbElementsService(37, 2) = wkSmlOpenKbnItem
                                 hinagata変換_DbElementsService(36, 2) =
                                         hinagataグループ名指定のhinagata変換(
                                         hinagataServiceImpl,
@@ -1557,7 +1557,7 @@ Public Class TemplateなどOtaasuke
             hinagata変換_DbElementsService(37, 1) =
                         "■{OpenKbnItem}■"
             If wkOpned = "あり" Then
-                hinagata変換_DbElementsService(37, 2) = mstplcurkbn
+                hinagata変換_DbElementsService(37, 2) = wkOpenKbnItem
                 wk_LrgKeyVal =
                         hinagataグループ名指定のhinagata変換(
                             hinagataServiceImpl,
@@ -1573,7 +1573,7 @@ Public Class TemplateなどOtaasuke
         End If
         If wkKbn = "中分類" Or wkKbn = "小分類" Then
             If wkMidOpned = "あり" Then
-                hinagata変換_DbElementsService(37, 2) = mid_mstplcurkbn
+                hinagata変換_DbElementsService(37, 2) = wkMidOpenKbnItem
                 wk_MidKeyVal =
                         hinagataグループ名指定のhinagata変換(
                             hinagataServiceImpl,
@@ -1590,7 +1590,7 @@ Public Class TemplateなどOtaasuke
 
         If wkKbn = "小分類" Then
             If wkSmlOpned = "あり" Then
-                hinagata変換_DbElementsService(37, 2) = sml_mstplcurkbn
+                hinagata変換_DbElementsService(37, 2) = wkSmlOpenKbnItem
                 wk_SmlKeyVal =
                              hinagataグループ名指定のhinagata変換(
                              hinagataServiceImpl,
@@ -1668,11 +1668,11 @@ Public Class TemplateなどOtaasuke
               "01_04_00_GetDbEleAryLrgMidSml部品.txt",
               hinagata変換_DbElementsService) & vbCr & vbLf
         End If
-        lrgTbl_DbElementsServiceImpl =
-            lrgTbl_DbElementsServiceImpl &
+        wk_GetDbEleArys_DbElementsService =
+            wk_GetDbEleArys_DbElementsService &
             wk_GetDbEleAryLrg_DbElementsService
-        wk_lrgTbl_DbElementsServiceImpl =
-            wk_lrgTbl_DbElementsServiceImpl &
+        wk_GetDbEleArys_DbElementsServiceImpl =
+            wk_GetDbEleArys_DbElementsServiceImpl &
             wk_GetDbEleAryLrg_DbElementsServiceImpl
         '#############################
         hinagata変換_DbElementsService = New Object(100, 2) {}
@@ -1683,7 +1683,7 @@ Public Class TemplateなどOtaasuke
             wk_isCheckLrg
         hinagata変換_DbElementsService(5, 1) = "■{02_02_GetDbEleArys}■"
         hinagata変換_DbElementsService(5, 2) =
-            lrgTbl_DbElementsServiceImpl
+            wk_GetDbEleArys_DbElementsService
         DbElementsService =
                     hinagataグループ名指定のhinagata変換(
                              hinagataService,
@@ -1701,7 +1701,7 @@ Public Class TemplateなどOtaasuke
         hinagata変換_DbElementsServiceImpl = New Object(100, 2) {}
         hinagata変換_DbElementsServiceImpl(1, 1) = "■{01_01_DbEleSmlPKs}■"
         hinagata変換_DbElementsServiceImpl(1, 2) =
-            wkPackageEntityRepository
+            wk_DbEleSmlPKs_DbElementsServiceImpl
         hinagata変換_DbElementsServiceImpl(2, 1) = "■{01_02_PackageEntityRepositorys}■"
         hinagata変換_DbElementsServiceImpl(2, 2) =
             wk_PackageEntityRepositorys_DbElementsServiceImpl
@@ -1713,7 +1713,7 @@ Public Class TemplateなどOtaasuke
             wk_isCheckLrg_DbElementsServiceImpl
         hinagata変換_DbElementsServiceImpl(5, 1) = "■{01_04_GetDbEleArys}■"
         hinagata変換_DbElementsServiceImpl(5, 2) =
-            wk_lrgTbl_DbElementsServiceImpl
+            wk_GetDbEleArys_DbElementsServiceImpl
         DbElementsServiceImpl =
                     hinagataグループ名指定のhinagata変換(
                              hinagataServiceImpl,
