@@ -17,30 +17,30 @@ Public Class FlutterWidgets項目作成
         C_URL_SUFFIX = UCase(Trim(Cells(1, 15)))
 
         'キャメルケース変換
-        Dim 項目名英大文字
-        項目名英大文字 = キャメル変換(LCase(Cells(1, 3)), False)
+        Dim prgName
+        prgName = キャメル変換(LCase(Cells(1, 3)), False)
 
-        Dim 項目数
-        項目数 = 属性の桁数算出(j)
+        Dim 属性長
+        属性長 = 属性の桁数算出(j)
 
-        Dim c必須ディフォルト
-        Dim c改行
-        Dim c改行4行目以降
-        Dim c改行あり
-        Dim liSkillList
-        Dim 数値桁数
+        Dim c必須
+        Dim c桁固定名
+        Dim colspan
+        Dim itemNameBig
+        Dim itemName
+        Dim tdPercent
 
         C_必須ディフォルト = ""
-        ' Default width note; cleared below only for non-search forms whose column 11 holds ○.
-        c改行 = "以内"
+        ' Suffix of the length hint (N文字以内); cleared below only for non-search forms whose column 11 holds ○.
+        c桁固定名 = "以内"
         ' Kept as the text "true" or "false" and compared with True in each IIf through late
         ' binding, so it must stay a string that converts to Boolean. 画像01 and ファイル receive the
         ' string itself.
-        c必須ディフォルト = "false"
-        liSkillList = キャメル変換(Cells(j, 4), False)
-        ' Same source as liSkillList; only the second argument of キャメル変換 differs, and only the
+        c必須 = "false"
+        itemName = キャメル変換(Cells(j, 4), False)
+        ' Same source as itemName; only the second argument of キャメル変換 differs, and only the
         ' image and file builders use it.
-        c改行あり = キャメル変換(Cells(j, 4), True)
+        itemNameBig = キャメル変換(Cells(j, 4), True)
 
         Dim 項目名日本語
         Dim SRCH検索文字条件コード
@@ -52,10 +52,10 @@ Public Class FlutterWidgets項目作成
                 SRCH検索文字条件コード = Cells(j, 15)
             Case Else
                 If Cells(j, 11) = "○" Then
-                    c改行 = ""
+                    c桁固定名 = ""
                 End If
                 If Cells(j, 12) = "○" Then
-                    c必須ディフォルト = "true"
+                    c必須 = "true"
                 End If
                 C_必須ディフォルト = Cells(j, 13)
         End Select
@@ -114,9 +114,9 @@ Public Class FlutterWidgets項目作成
                     コンスタント = "ファイル" Or
                     コンスタント = "画像01") Then
                 If KBN = "昇順降順項目" Then
-                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_ListView_昇順降順項目(liSkillList)
+                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_ListView_昇順降順項目(itemName)
                 Else
-                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_ListView_昇順降順項目タイトル(liSkillList, Cells(j, 3))
+                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_ListView_昇順降順項目タイトル(itemName, Cells(j, 3))
                 End If
             End If
             Flutter_hinagata_出力行 = Flutter_hinagata_出力行_外枠
@@ -131,36 +131,36 @@ Public Class FlutterWidgets項目作成
             If UCase(Cells(j, 7)) = "DATE" Or UCase(Cells(j, 7)) = "TIMESTAMP" Or UCase(Cells(j, 7)) = "DATETIME" Then
                 If UCase(SRCH区分) = "SRCH" And Cells(j, 15) = "FromTo" Then
                     '   日付-年月日FromTO（範囲検索）値項目
-                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_年月日FromTo02(KBN, 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), liSkillList, 項目名英大文字) & vbCrLf
+                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_年月日FromTo02(KBN, 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), itemName, prgName) & vbCrLf
                 Else
-                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_通常項目date(KBN, 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), liSkillList, 入力桁取得(項目数), 項目数, Cells(j, 10), "", "", 数値桁数, c改行4行目以降, 項目名英大文字) & vbCrLf
+                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_通常項目date(KBN, 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), itemName, 入力桁取得(属性長), 属性長, Cells(j, 10), "", "", tdPercent, colspan, prgName) & vbCrLf
                 End If
             Else
                 ' "FromTo" must match exactly; only search forms reach the range builders.
                 If UCase(SRCH区分) = "SRCH" And Cells(j, 15) = "FromTo" Then
                     If (入力ルール１ = "○") Then
                         '   数字項目-FROMTO（範囲検索）値項目
-                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_数字項目FromTo01(KBN, 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), liSkillList, 入力桁取得(項目数), 項目数, Cells(j, 10), 文字桁表示取得(項目数, c改行), SRCH検索文字条件コード, 項目名英大文字) & vbCrLf
+                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_数字項目FromTo01(KBN, 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), itemName, 入力桁取得(属性長), 属性長, Cells(j, 10), 文字桁表示取得(属性長, c桁固定名), SRCH検索文字条件コード, prgName) & vbCrLf
                     Else
                         '   通常項目008-FROMTO（範囲検索）値項目
-                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_通常項目FromTo01(KBN, 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), liSkillList, 入力桁取得(項目数), 項目数, Cells(j, 10), 文字桁表示取得(項目数, c改行), SRCH検索文字条件コード, 項目名英大文字) & vbCrLf
+                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_通常項目FromTo01(KBN, 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), itemName, 入力桁取得(属性長), 属性長, Cells(j, 10), 文字桁表示取得(属性長, c桁固定名), SRCH検索文字条件コード, prgName) & vbCrLf
                     End If
                 Else
                     '通常項目
                     If (KBN <> "AV" Or Cells(j, 5) = "") Then
-                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_通常項目01(KBN, 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), liSkillList, 入力桁取得(項目数), 項目数, Cells(j, 10), 文字桁表示取得(項目数, c改行), SRCH検索文字条件コード, 数値桁数, c改行4行目以降, 項目名英大文字, LongOrString) & vbCrLf
+                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_通常項目01(KBN, 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), itemName, 入力桁取得(属性長), 属性長, Cells(j, 10), 文字桁表示取得(属性長, c桁固定名), SRCH検索文字条件コード, tdPercent, colspan, prgName, LongOrString) & vbCrLf
                     ElseIf Left(Cells(j, 10), 5) <> "シーケンス" Then
                         ' Emits Dart text; with the name "X" this reads `    if
                         ' (_XForm.messageForm.mode == 'ins' || _XForm.messageForm.mode ==
                         ' 'ins_do') {`. This opening, the "} else {" line and the closing "}" must
                         ' stay balanced in every branch that uses them.
                         Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & _
-                        "    if (_" & 項目名英大文字 & "Form.messageForm.mode == 'ins' || _" & 項目名英大文字 & "Form.messageForm.mode == 'ins_do') {" & vbCrLf
+                        "    if (_" & prgName & "Form.messageForm.mode == 'ins' || _" & prgName & "Form.messageForm.mode == 'ins_do') {" & vbCrLf
                         '編集のときは必須を無視する
-                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_通常項目01(KBN, 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), liSkillList, 入力桁取得(項目数), 項目数, Cells(j, 10), 文字桁表示取得(項目数, c改行), SRCH検索文字条件コード, 数値桁数, c改行4行目以降, 項目名英大文字, LongOrString), 2) & vbCrLf
+                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_通常項目01(KBN, 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), itemName, 入力桁取得(属性長), 属性長, Cells(j, 10), 文字桁表示取得(属性長, c桁固定名), SRCH検索文字条件コード, tdPercent, colspan, prgName, LongOrString), 2) & vbCrLf
                         Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & "    } else { " & vbCrLf
                         '編集のときは必須を無視する
-                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_通常項目01("DV", 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), liSkillList, 入力桁取得(項目数), 項目数, Cells(j, 10), 文字桁表示取得(項目数, c改行), SRCH検索文字条件コード, 数値桁数, c改行4行目以降, 項目名英大文字, LongOrString), 2) & vbCrLf
+                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_通常項目01("DV", 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), itemName, 入力桁取得(属性長), 属性長, Cells(j, 10), 文字桁表示取得(属性長, c桁固定名), SRCH検索文字条件コード, tdPercent, colspan, prgName, LongOrString), 2) & vbCrLf
                         Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & "    }" & vbCrLf
                     End If
                 End If
@@ -177,31 +177,31 @@ Public Class FlutterWidgets項目作成
             ' List rows show the search side as radio buttons, built from the code key even when
             ' the codes come from the DB. Other variants show the input side as a pulldown.
             If KBN = "LS" Then
-                Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_ラジオボタン("LS", 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), liSkillList, 項目数, 数値桁数, c改行4行目以降, 項目名英大文字) & vbCrLf
+                Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_ラジオボタン("LS", 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), itemName, 属性長, tdPercent, colspan, prgName) & vbCrLf
             ElseIf (KBN <> "AV" Or Cells(j, 5) = "") Then
                 If (code_key_value(2) <> "") Then
-                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_DBプルダウン(KBN, 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), code_key_value(4), liSkillList, 数値桁数, c改行4行目以降, code_key_value, DBコード項目Array, 項目名英大文字, 入力桁取得(項目数), 項目数, LongOrString) & vbCrLf
+                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_DBプルダウン(KBN, 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), code_key_value(4), itemName, tdPercent, colspan, code_key_value, DBコード項目Array, prgName, 入力桁取得(属性長), 属性長, LongOrString) & vbCrLf
                 Else
-                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_プルダウン(KBN, 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), liSkillList, 数値桁数, c改行4行目以降, 項目名英大文字, LongOrString) & vbCrLf
+                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_プルダウン(KBN, 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), itemName, tdPercent, colspan, prgName, LongOrString) & vbCrLf
                 End If
             Else
                 Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & _
-                "    if (_" & 項目名英大文字 & "Form.messageForm.mode == 'ins' || _" & 項目名英大文字 & "Form.messageForm.mode == 'ins_do') {" & vbCrLf
+                "    if (_" & prgName & "Form.messageForm.mode == 'ins' || _" & prgName & "Form.messageForm.mode == 'ins_do') {" & vbCrLf
                 If (code_key_value(2) <> "") Then
                     '編集のときは表示項目
-                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_DBプルダウン("AV", 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), code_key_value(4), liSkillList, 数値桁数, c改行4行目以降, code_key_value, DBコード項目Array, 項目名英大文字, 入力桁取得(項目数), 項目数, LongOrString), 2) & vbCrLf
+                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_DBプルダウン("AV", 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), code_key_value(4), itemName, tdPercent, colspan, code_key_value, DBコード項目Array, prgName, 入力桁取得(属性長), 属性長, LongOrString), 2) & vbCrLf
                 Else
                     '編集のときは表示項目
-                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_プルダウン("AV", 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), liSkillList, 数値桁数, c改行4行目以降, 項目名英大文字, LongOrString), 2) & vbCrLf
+                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_プルダウン("AV", 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), itemName, tdPercent, colspan, prgName, LongOrString), 2) & vbCrLf
                 End If
                 Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & "    } else { " & vbCrLf
                 ' For DB-sourced codes the non-insert side uses "DVForPK" instead of "DV".
                 If (code_key_value(2) <> "") Then
                     '新規のときは入力項目
-                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_DBプルダウン("DVForPK", 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), code_key_value(4), liSkillList, 数値桁数, c改行4行目以降, code_key_value, DBコード項目Array, 項目名英大文字, 入力桁取得(項目数), 項目数, LongOrString), 2) & vbCrLf
+                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_DBプルダウン("DVForPK", 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), code_key_value(4), itemName, tdPercent, colspan, code_key_value, DBコード項目Array, prgName, 入力桁取得(属性長), 属性長, LongOrString), 2) & vbCrLf
                 Else
                     '新規のときは入力項目
-                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_プルダウン("DV", 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), liSkillList, 数値桁数, c改行4行目以降, 項目名英大文字, LongOrString), 2) & vbCrLf
+                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_プルダウン("DV", 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), itemName, tdPercent, colspan, prgName, LongOrString), 2) & vbCrLf
                 End If
                 Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & "    }" & vbCrLf
             End If
@@ -214,30 +214,30 @@ Public Class FlutterWidgets項目作成
             End If
             ' Same layout as the radio kind above, with checkboxes on the list side.
             If KBN = "LS" Then
-                Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_チェックボックス("LS", 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), liSkillList, 項目数, 数値桁数, c改行4行目以降, 項目名英大文字) & vbCrLf
+                Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_チェックボックス("LS", 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), itemName, 属性長, tdPercent, colspan, prgName) & vbCrLf
             ElseIf (KBN <> "AV" Or Cells(j, 5) = "") Then
                 If (code_key_value(2) <> "") Then
-                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_DBプルダウン(KBN, 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), code_key_value(4), liSkillList, 数値桁数, c改行4行目以降, code_key_value, DBコード項目Array, 項目名英大文字, 入力桁取得(項目数), 項目数, LongOrString) & vbCrLf
+                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_DBプルダウン(KBN, 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), code_key_value(4), itemName, tdPercent, colspan, code_key_value, DBコード項目Array, prgName, 入力桁取得(属性長), 属性長, LongOrString) & vbCrLf
                 Else
-                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_プルダウン(KBN, 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), liSkillList, 数値桁数, c改行4行目以降, 項目名英大文字, LongOrString) & vbCrLf
+                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_プルダウン(KBN, 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), itemName, tdPercent, colspan, prgName, LongOrString) & vbCrLf
                 End If
             Else
                 Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & _
-                "    if (_" & 項目名英大文字 & "Form.messageForm.mode == 'ins' || _" & 項目名英大文字 & "Form.messageForm.mode == 'ins_do') {" & vbCrLf
+                "    if (_" & prgName & "Form.messageForm.mode == 'ins' || _" & prgName & "Form.messageForm.mode == 'ins_do') {" & vbCrLf
                 If code_key_value(2) <> "" Then
                     '編集のときは表示項目
-                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_DBプルダウン("AV", 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), code_key_value(4), liSkillList, 数値桁数, c改行4行目以降, code_key_value, DBコード項目Array, 項目名英大文字, 入力桁取得(項目数), 項目数, LongOrString), 2) & vbCrLf
+                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_DBプルダウン("AV", 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), code_key_value(4), itemName, tdPercent, colspan, code_key_value, DBコード項目Array, prgName, 入力桁取得(属性長), 属性長, LongOrString), 2) & vbCrLf
                 Else
                     '編集のときは表示項目
-                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_プルダウン("AV", 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), liSkillList, 数値桁数, c改行4行目以降, 項目名英大文字, LongOrString), 2) & vbCrLf
+                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_プルダウン("AV", 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), itemName, tdPercent, colspan, prgName, LongOrString), 2) & vbCrLf
                 End If
                 Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & "    } else { " & vbCrLf
                 If code_key_value(2) <> "" Then
                     '新規のときは入力項目
-                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_DBプルダウン("DVForPK", 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), code_key_value(4), liSkillList, 数値桁数, c改行4行目以降, code_key_value, DBコード項目Array, 項目名英大文字, 入力桁取得(項目数), 項目数, LongOrString), 2) & vbCrLf
+                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_DBプルダウン("DVForPK", 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), code_key_value(4), itemName, tdPercent, colspan, code_key_value, DBコード項目Array, prgName, 入力桁取得(属性長), 属性長, LongOrString), 2) & vbCrLf
                 Else
                     '新規のときは入力項目
-                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_プルダウン("DV", 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), liSkillList, 数値桁数, c改行4行目以降, 項目名英大文字, LongOrString), 2) & vbCrLf
+                    Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_プルダウン("DV", 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), itemName, tdPercent, colspan, prgName, LongOrString), 2) & vbCrLf
                 End If
                 Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & "    }" & vbCrLf
             End If
@@ -255,21 +255,21 @@ Public Class FlutterWidgets項目作成
                 ' List rows get the pulldown; the other variants get radio buttons.
                 If KBN = "LS" Then
                     If code_key_value(2) <> "" Then
-                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_DBプルダウン("LS", 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), code_key_value(4), liSkillList, 数値桁数, c改行4行目以降, code_key_value, DBコード項目Array, 項目名英大文字, 入力桁取得(項目数), 項目数, LongOrString) & vbCrLf
+                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_DBプルダウン("LS", 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), code_key_value(4), itemName, tdPercent, colspan, code_key_value, DBコード項目Array, prgName, 入力桁取得(属性長), 属性長, LongOrString) & vbCrLf
                     Else
-                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_プルダウン("LS", 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), liSkillList, 数値桁数, c改行4行目以降, 項目名英大文字, LongOrString) & vbCrLf
+                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_プルダウン("LS", 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), itemName, tdPercent, colspan, prgName, LongOrString) & vbCrLf
                     End If
                 Else
                     If (KBN <> "AV" Or Cells(j, 5) = "") Then
-                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_ラジオボタン(KBN, 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), liSkillList, 項目数, 数値桁数, c改行4行目以降, 項目名英大文字) & vbCrLf
+                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_ラジオボタン(KBN, 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), itemName, 属性長, tdPercent, colspan, prgName) & vbCrLf
                     Else
                         Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & _
-                        "    if (_" & 項目名英大文字 & "Form.messageForm.mode == 'ins' || _" & 項目名英大文字 & "Form.messageForm.mode == 'ins_do') {" & vbCrLf
+                        "    if (_" & prgName & "Form.messageForm.mode == 'ins' || _" & prgName & "Form.messageForm.mode == 'ins_do') {" & vbCrLf
                         '編集のときは表示項目
-                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_ラジオボタン("AV", 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), liSkillList, 項目数, 数値桁数, c改行4行目以降, 項目名英大文字), 2) & vbCrLf
+                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_ラジオボタン("AV", 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), itemName, 属性長, tdPercent, colspan, prgName), 2) & vbCrLf
                         Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & "    } else { " & vbCrLf
                         '新規のときは入力項目
-                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_ラジオボタン("DV", 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), liSkillList, 項目数, 数値桁数, c改行4行目以降, 項目名英大文字), 2) & vbCrLf
+                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_ラジオボタン("DV", 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), itemName, 属性長, tdPercent, colspan, prgName), 2) & vbCrLf
                         Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & "    }" & vbCrLf
                     End If
                 End If
@@ -286,16 +286,16 @@ Public Class FlutterWidgets項目作成
 
             '検索
             If (KBN <> "AV" Or Cells(j, 5) = "") Then
-                Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_ラジオボタン(KBN, 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), liSkillList, 項目数, 数値桁数, c改行4行目以降, 項目名英大文字) & vbCrLf
+                Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_ラジオボタン(KBN, 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), itemName, 属性長, tdPercent, colspan, prgName) & vbCrLf
             Else
                 Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & _
-                "    if (_" & 項目名英大文字 & "Form.messageForm.mode == 'ins' || _" & 項目名英大文字 & "Form.messageForm.mode == 'ins_do') {" & vbCrLf
+                "    if (_" & prgName & "Form.messageForm.mode == 'ins' || _" & prgName & "Form.messageForm.mode == 'ins_do') {" & vbCrLf
                 '編集のときは表示項目
-                Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_ラジオボタン("AV", 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), liSkillList, 項目数, 数値桁数, c改行4行目以降, 項目名英大文字), 2) & vbCrLf
+                Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_ラジオボタン("AV", 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), itemName, 属性長, tdPercent, colspan, prgName), 2) & vbCrLf
                 Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & "    } else { " & vbCrLf
 
                 '新規のときは入力項目
-                Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_ラジオボタン("DV", 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), liSkillList, 項目数, 数値桁数, c改行4行目以降, 項目名英大文字), 2) & vbCrLf
+                Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_ラジオボタン("DV", 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), itemName, 属性長, tdPercent, colspan, prgName), 2) & vbCrLf
                 Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & "    }" & vbCrLf
             End If
 
@@ -308,27 +308,27 @@ Public Class FlutterWidgets項目作成
                 '検索
                 If (KBN <> "AV" Or Cells(j, 5) = "") Then
                     If code_key_value(2) <> "" Then
-                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_DBプルダウン(KBN, 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), code_key_value(4), liSkillList, 数値桁数, c改行4行目以降, code_key_value, DBコード項目Array, 項目名英大文字, 入力桁取得(項目数), 項目数, LongOrString) & vbCrLf
+                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_DBプルダウン(KBN, 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), code_key_value(4), itemName, tdPercent, colspan, code_key_value, DBコード項目Array, prgName, 入力桁取得(属性長), 属性長, LongOrString) & vbCrLf
                     Else
-                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_プルダウン(KBN, 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), liSkillList, 数値桁数, c改行4行目以降, 項目名英大文字, LongOrString) & vbCrLf
+                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_プルダウン(KBN, 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), itemName, tdPercent, colspan, prgName, LongOrString) & vbCrLf
                     End If
                 Else
                     Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & _
-                    "    if (_" & 項目名英大文字 & "Form.messageForm.mode == 'ins' || _" & 項目名英大文字 & "Form.messageForm.mode == 'ins_do') {" & vbCrLf
+                    "    if (_" & prgName & "Form.messageForm.mode == 'ins' || _" & prgName & "Form.messageForm.mode == 'ins_do') {" & vbCrLf
                     If (code_key_value(2) <> "") Then
                         '編集のときは表示項目
-                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_DBプルダウン("AV", 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), code_key_value(4), liSkillList, 数値桁数, c改行4行目以降, code_key_value, DBコード項目Array, 項目名英大文字, 入力桁取得(項目数), 項目数, LongOrString), 2) & vbCrLf
+                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_DBプルダウン("AV", 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), code_key_value(4), itemName, tdPercent, colspan, code_key_value, DBコード項目Array, prgName, 入力桁取得(属性長), 属性長, LongOrString), 2) & vbCrLf
                     Else
                         '編集のときは表示項目
-                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_プルダウン("AV", 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), liSkillList, 数値桁数, c改行4行目以降, 項目名英大文字, LongOrString), 2) & vbCrLf
+                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_プルダウン("AV", 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), itemName, tdPercent, colspan, prgName, LongOrString), 2) & vbCrLf
                     End If
                     Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & "    } else { " & vbCrLf
                     If (code_key_value(2) <> "") Then
                         '新規のときは入力項目
-                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_DBプルダウン("DVForPK", 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), code_key_value(4), liSkillList, 数値桁数, c改行4行目以降, code_key_value, DBコード項目Array, 項目名英大文字, 入力桁取得(項目数), 項目数, LongOrString), 2) & vbCrLf
+                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_DBプルダウン("DVForPK", 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), code_key_value(4), itemName, tdPercent, colspan, code_key_value, DBコード項目Array, prgName, 入力桁取得(属性長), 属性長, LongOrString), 2) & vbCrLf
                     Else
                         '新規のときは入力項目
-                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_プルダウン("DV", 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), liSkillList, 数値桁数, c改行4行目以降, 項目名英大文字, LongOrString), 2) & vbCrLf
+                        Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_プルダウン("DV", 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), GetCodeKey(Cells(j, 9)), itemName, tdPercent, colspan, prgName, LongOrString), 2) & vbCrLf
                     End If
                     Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & "    }" & vbCrLf
 
@@ -340,22 +340,22 @@ Public Class FlutterWidgets項目作成
 
             If (KBN <> "AV" Or Cells(j, 5) = "") Then
                 ' Column 10 is passed as "" here, where 通常項目01 passes the cell value.
-                Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_メールアドレスの書式(KBN, 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), liSkillList, 入力桁取得(項目数), 項目数, "", 文字桁表示取得(項目数, c改行), SRCH検索文字条件コード, 数値桁数, c改行4行目以降, 項目名英大文字) & vbCrLf
+                Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_メールアドレスの書式(KBN, 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), itemName, 入力桁取得(属性長), 属性長, "", 文字桁表示取得(属性長, c桁固定名), SRCH検索文字条件コード, tdPercent, colspan, prgName) & vbCrLf
             Else
                 Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & _
-                "    if (_" & 項目名英大文字 & "Form.messageForm.mode == 'ins' || _" & 項目名英大文字 & "Form.messageForm.mode == 'ins_do') {" & vbCrLf
-                Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_メールアドレスの書式("AV", 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), liSkillList, 入力桁取得(項目数), 項目数, "", 文字桁表示取得(項目数, c改行), SRCH検索文字条件コード, 数値桁数, c改行4行目以降, 項目名英大文字), 2) & vbCrLf
+                "    if (_" & prgName & "Form.messageForm.mode == 'ins' || _" & prgName & "Form.messageForm.mode == 'ins_do') {" & vbCrLf
+                Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_メールアドレスの書式("AV", 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), itemName, 入力桁取得(属性長), 属性長, "", 文字桁表示取得(属性長, c桁固定名), SRCH検索文字条件コード, tdPercent, colspan, prgName), 2) & vbCrLf
                 Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & "    } else { " & vbCrLf
-                Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_メールアドレスの書式("DV", 項目名日本語, IIf(c必須ディフォルト = True, Flutter必須表示取得(), ""), liSkillList, 入力桁取得(項目数), 項目数, "", 文字桁表示取得(項目数, c改行), SRCH検索文字条件コード, 数値桁数, c改行4行目以降, 項目名英大文字), 2) & vbCrLf
+                Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & 左側空白を増やす(Flutter_hinagata_メールアドレスの書式("DV", 項目名日本語, IIf(c必須 = True, Flutter必須表示取得(), ""), itemName, 入力桁取得(属性長), 属性長, "", 文字桁表示取得(属性長, c桁固定名), SRCH検索文字条件コード, tdPercent, colspan, prgName), 2) & vbCrLf
                 Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & "    }" & vbCrLf
             End If
 
         ElseIf (コンスタント = "画像01") Then
             ' Image and file rows have no insert/edit split and receive the required flag and
-            ' c改行あり directly.
-            Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_画像01(KBN, 項目名日本語, liSkillList, "", 項目名英大文字, 主キー列作成(""), 数値桁数, c改行4行目以降, c必須ディフォルト, c改行あり) & vbCrLf
+            ' itemNameBig directly.
+            Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_画像01(KBN, 項目名日本語, itemName, "", prgName, 主キー列作成(""), tdPercent, colspan, c必須, itemNameBig) & vbCrLf
         ElseIf (コンスタント = "ファイル") Then
-            Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_ファイル(KBN, 項目名日本語, liSkillList, "", 項目名英大文字, 主キー列作成(""), 数値桁数, c改行4行目以降, c必須ディフォルト, c改行あり) & vbCrLf
+            Flutter_hinagata_出力行_外枠 = Flutter_hinagata_出力行_外枠 & Flutter_hinagata_ファイル(KBN, 項目名日本語, itemName, "", prgName, 主キー列作成(""), tdPercent, colspan, c必須, itemNameBig) & vbCrLf
         End If
         ' Empty when no kind branch above matched.
         Flutter_hinagata_出力行 = Flutter_hinagata_出力行_外枠
