@@ -45,18 +45,18 @@ Module Module1_一気にPGM作成Otaasuke
             Dim 処理対象シートに値を入れるWKmessagesProperties1, 処理対象シートに値を入れるWKmessagesProperties2
             Dim シートindex
             For シートindex = 1 To UBound(シート配列達, 1)
-                ' Sheets with these names, and sheets with either code cell blank, are skipped
+                ' Sheets with these names, and sheets with the schema or table-name cell blank, are skipped
                 ' without a message.
                 If シート名配列達(シートindex) <> "ReadMe" And シート名配列達(シートindex) <> "コード一覧表" And シート名配列達(シートindex) <> "★ひな形★" And シート名配列達(シートindex) <> "★TOOL用コンスタント★" Then
                     If Trim(LCase(CellsOnIDX(シートindex, 3, 3))) <> "" And Trim(LCase(CellsOnIDX(シートindex, 2, 3))) <> "" Then
                         '処理対象のシートを、アクティブシートにする。
                         アクティブシートIDX = シートindex
 
-                        Dim トランザクションテーブル名_筐体コード
-                        Dim トランザクションテーブル名_機能コード
+                        Dim スキーマ名
+                        Dim テーブル名
 
-                        トランザクションテーブル名_筐体コード = Trim(LCase(CellsOnIDX(シートindex, 3, 3)))
-                        トランザクションテーブル名_機能コード = Trim(LCase(CellsOnIDX(シートindex, 2, 3)))
+                        スキーマ名 = Trim(LCase(CellsOnIDX(シートindex, 3, 3)))
+                        テーブル名 = Trim(LCase(CellsOnIDX(シートindex, 2, 3)))
 
                         テーブル内DbElement達マップ = Nothing
                         テーブル内DbElement達マップ = New Scripting.Dictionary
@@ -67,7 +67,7 @@ Module Module1_一気にPGM作成Otaasuke
 
                         WritePgmOtasuke(処理対象シートに値を入れるWKmessagesProperties1, 処理対象シートに値を入れるWKmessagesProperties2)
 
-                        MsgAndFile("「" & トランザクションテーブル名_筐体コード & "." & トランザクションテーブル名_機能コード & "」テーブル用PGMを作成しました。", sw, MessageBoxIcon.Information)
+                        MsgAndFile("「" & スキーマ名 & "." & テーブル名 & "」テーブル用PGMを作成しました。", sw, MessageBoxIcon.Information)
                     End If
                 End If
             Next
@@ -347,30 +347,30 @@ Module Module1_一気にPGM作成Otaasuke
                         Then
 
                 idx項目名 = j
-                Dim ｐieces
-                ｐieces = Split(項目名日本語取得(idx項目名), "・")
+                Dim pieces
+                pieces = Split(項目名日本語取得(idx項目名), "・")
                 ' Pads the split result so indexes 0 to 2 always exist; a one-piece name leaves
                 ' pieces 1 and 2 as "" after the loop below. Pieces past index 2 are never read.
-                ReDim Preserve ｐieces(3)
+                ReDim Preserve pieces(3)
                 For k = 0 To 2
-                    If IsDBNull(ｐieces(k)) Or IsNothing(ｐieces(k)) Then
-                        ｐieces(k) = ""
+                    If IsDBNull(pieces(k)) Or IsNothing(pieces(k)) Then
+                        pieces(k) = ""
                     End If
                 Next
 
-                Dim 現在のインデントとして利用するｐiecesの位置
+                Dim 現在のインデントとして利用するpiecesの位置
                 ' Blank or non-numeric indent counts as level 1. A level above 3 or below 1
                 ' matches none of the blocks below, so that row gets no indent data.
                 If 項目名インデント取得(idx項目名) <> "" And IsNumeric(項目名インデント取得(idx項目名)) Then
-                    現在のインデントとして利用するｐiecesの位置 = CInt(項目名インデント取得(idx項目名))
+                    現在のインデントとして利用するpiecesの位置 = CInt(項目名インデント取得(idx項目名))
                 Else
-                    現在のインデントとして利用するｐiecesの位置 = 1
+                    現在のインデントとして利用するpiecesの位置 = 1
                 End If
 
                 idx項目名WK = ""
                 データタイプWK = ""
 
-                If 現在のインデントとして利用するｐiecesの位置 = 1 Then
+                If 現在のインデントとして利用するpiecesの位置 = 1 Then
                     '            以下ブロックが一つ目の配列としてインデント''となる。
                     C_TDインデントデータ(idx項目名, 1) = ""
                     ' Counts are written to the start row of the group being closed. The start
@@ -385,7 +385,7 @@ Module Module1_一気にPGM作成Otaasuke
                     EX_GYO_idx項目名WK_Oyaの数 = 0
                     EX_GYO_データタイプWK_Oyaの数 = 0
 
-                    インデント文字 = ｐieces(0) & IIf(ｐieces(1) = "", "", "・" & ｐieces(1)) & IIf(ｐieces(2) = "", "", "・" & ｐieces(2))
+                    インデント文字 = pieces(0) & IIf(pieces(1) = "", "", "・" & pieces(1)) & IIf(pieces(2) = "", "", "・" & pieces(2))
                     If インデント文字 = "" Then
                         インデント文字 = "　"
                     End If
@@ -397,12 +397,12 @@ Module Module1_一気にPGM作成Otaasuke
                     データタイプWK_Oya = データタイプWK
                 End If
 
-                If 現在のインデントとして利用するｐiecesの位置 = 2 Then
+                If 現在のインデントとして利用するpiecesの位置 = 2 Then
                     '        処理中のidx項目名を主キーとするグルーピング項目を設定する。
                     'idx項目名を主キーとするグルーピング項目
-                    idx項目名WK = ｐieces(0)
+                    idx項目名WK = pieces(0)
                     If idx項目名WK <> idx項目名WK_Oya Then
-                        C_TDインデントデータ(idx項目名, 1) = ｐieces(0)
+                        C_TDインデントデータ(idx項目名, 1) = pieces(0)
                         C_TDインデントデータ(EX_GYO_idx項目名WK_Oya, 2) = EX_GYO_idx項目名WK_Oyaの数
                         EX_GYO_idx項目名WK_Oyaの数 = 0
                         EX_GYO_idx項目名WK_Oya = idx項目名
@@ -416,7 +416,7 @@ Module Module1_一気にPGM作成Otaasuke
                     ' counts.
                     EX_GYO_idx項目名WK_Oyaの数 = EX_GYO_idx項目名WK_Oyaの数 + 1
                     '        処理中のidx項目名を主キーとする日本語名
-                    インデント文字 = ｐieces(1) & IIf(ｐieces(2) = "", "", "・" & ｐieces(2))
+                    インデント文字 = pieces(1) & IIf(pieces(2) = "", "", "・" & pieces(2))
                     If インデント文字 = "" Then
                         インデント文字 = "　"
                     End If
@@ -431,10 +431,10 @@ Module Module1_一気にPGM作成Otaasuke
                 ' in column 1 and X in column 3, the second gets blanks, and the third gets Y. At
                 ' the end the first row holds 3 in column 2 and 2 in column 4, and the third row
                 ' holds 1 in column 4.
-                If 現在のインデントとして利用するｐiecesの位置 = 3 Then
+                If 現在のインデントとして利用するpiecesの位置 = 3 Then
                     '        グルーピング項目
-                    idx項目名WK = ｐieces(0)
-                    データタイプWK = ｐieces(1)
+                    idx項目名WK = pieces(0)
+                    データタイプWK = pieces(1)
 
                     If idx項目名WK = idx項目名WK_Oya And データタイプWK = データタイプWK_Oya Then   'データタイプWk作成
                         C_TDインデントデータ(idx項目名, 1) = ""
@@ -443,17 +443,17 @@ Module Module1_一気にPGM作成Otaasuke
                         ' Same group but a new second-level label closes the second-level group
                         ' only.
                         C_TDインデントデータ(idx項目名, 1) = ""
-                        C_TDインデントデータ(idx項目名, 3) = ｐieces(1)
+                        C_TDインデントデータ(idx項目名, 3) = pieces(1)
                         C_TDインデントデータ(EX_GYO_データタイプWK_Oya, 4) = EX_GYO_データタイプWK_Oyaの数
                         EX_GYO_データタイプWK_Oyaの数 = 0
                         EX_GYO_データタイプWK_Oya = idx項目名
                     ElseIf idx項目名WK <> idx項目名WK_Oya Then   'データタイプWk作成
                         ' A new first-level label closes both groups.
-                        C_TDインデントデータ(idx項目名, 1) = ｐieces(0)
+                        C_TDインデントデータ(idx項目名, 1) = pieces(0)
                         C_TDインデントデータ(EX_GYO_idx項目名WK_Oya, 2) = EX_GYO_idx項目名WK_Oyaの数
                         EX_GYO_idx項目名WK_Oyaの数 = 0
                         EX_GYO_idx項目名WK_Oya = idx項目名
-                        C_TDインデントデータ(idx項目名, 3) = ｐieces(1)
+                        C_TDインデントデータ(idx項目名, 3) = pieces(1)
                         C_TDインデントデータ(EX_GYO_データタイプWK_Oya, 4) = EX_GYO_データタイプWK_Oyaの数
                         EX_GYO_データタイプWK_Oyaの数 = 0
                         EX_GYO_データタイプWK_Oya = idx項目名
@@ -463,7 +463,7 @@ Module Module1_一気にPGM作成Otaasuke
                     EX_GYO_データタイプWK_Oyaの数 = EX_GYO_データタイプWK_Oyaの数 + 1
 
                     '        処理中のidx項目名を主キーとする日本語名
-                    インデント文字 = ｐieces(2)
+                    インデント文字 = pieces(2)
                     If インデント文字 = "" Then
                         インデント文字 = "　"
                     End If
