@@ -142,7 +142,7 @@ Public Class Form1
 
         Dim wb As NPOI.SS.UserModel.IWorkbook = Nothing
         Dim fileStream As FileStream = Nothing
-        Dim シートの列の最大 As Integer
+        Dim シートの行の最大 As Integer
 
         Try
             If InStr(Path.GetFileName(ExcelName.Text), ".xlsx") = 0 Then
@@ -175,17 +175,17 @@ Public Class Form1
                         ' code list, and 400 for table sheets, matching the 400-row scan in
                         ' KoumokuChecks.
                         Case "★TOOL用コンスタント★"
-                            シートの列の最大 = 50
+                            シートの行の最大 = 50
                         Case "コード一覧表"
-                            シートの列の最大 = 5000
+                            シートの行の最大 = 5000
                         Case Else
-                            シートの列の最大 = 400
+                            シートの行の最大 = 400
                     End Select
 
                     ' LastRowNum is zero-based, so the row count is LastRowNum + 1, capped by the
                     ' per-sheet limit. For example, last index 119 on a table sheet reads 120
                     ' rows, not 400.
-                    Dim row_last As Integer = IIf(シートの列の最大 > sheets.LastRowNum + 1, sheets.LastRowNum + 1, シートの列の最大)
+                    Dim row_last As Integer = IIf(シートの行の最大 > sheets.LastRowNum + 1, sheets.LastRowNum + 1, シートの行の最大)
                     ' Bounds are 0..row_last + 1 and 0..17. Values are stored at (i + 1, colIDX + 1),
                     ' so indexes match Excel's 1-based row and column numbers, and row 0, column 0
                     ' and the row after the last stay empty (the item scans stop on that empty row).
@@ -928,12 +928,12 @@ Public Class Form1
                 End If
                 cd_sheet = oSheets("★TOOL用コンスタント★")
                 ' Only the row count comes from this named range. Kinds are read from column A of
-                ' the constants sheet, starting at sheet row 3 (rahni + 2). Column E "○" allows
+                ' the constants sheet, starting at sheet row 3 (rng_cd1行 + 2). Column E "○" allows
                 ' 桁固定, and column F "○" requires a code value.
                 Dim rng_cd1 As Excel.Range = cd_sheet("★項目チェック内容と必要パラメータ★")
                 Dim rower As Object
                 Dim idx_n As Integer
-                Dim rahni As Object
+                Dim rng_cd1行 As Object
 
                 cd_sheet = oSheets("★TOOL用コンスタント★")
                 With cd_sheet
@@ -945,12 +945,12 @@ Public Class Form1
                 Dim row As Integer = rng_cd1.Row
                 idx_n = 0
                 rower = rowCount
-                For rahni = 1 To CInt(rower)
-                    If c1(Target.Row, 10).Text.ToString = ws_cd(rahni + 2, 1).Text.ToString Then
-                        idx_n = rahni
+                For rng_cd1行 = 1 To CInt(rower)
+                    If c1(Target.Row, 10).Text.ToString = ws_cd(rng_cd1行 + 2, 1).Text.ToString Then
+                        idx_n = rng_cd1行
                         ' If the kind does not allow 桁固定, K is cleared, with a warning only when
                         ' it held a value. If it does allow it, any value other than ○ becomes ○.
-                        If ws_cd(rahni + 2, 5).Text.ToString <> "○" Then
+                        If ws_cd(rng_cd1行 + 2, 5).Text.ToString <> "○" Then
                             If c1(Target.Row, 11).Text.ToString = "" Then
                                 Exit For
                             End If
@@ -1089,17 +1089,17 @@ Public Class Form1
                 ' at 3, or by empty when P is empty. For example, "a・b・c・d" gives 3.
                 If c1(Target.Row, 17).Text.ToString <> "" And (c1(Target.Row, 17).Text.ToString < "1" Or
                         c1(Target.Row, 17).Text.ToString > "3") Then
-                    Dim intent As Object = ""
+                    Dim indent As Object = ""
                     If c1(Target.Row, 16).Text.ToString <> "" Then
-                        intent = UBound(Split(c1(Target.Row, 16).Text.ToString, "・")) + 1
-                        If intent > 3 Then
-                            intent = 3
+                        indent = UBound(Split(c1(Target.Row, 16).Text.ToString, "・")) + 1
+                        If indent > 3 Then
+                            indent = 3
                         End If
-                        intent = CStr(intent)
+                        indent = CStr(indent)
                     End If
                     Call MsgAndFileOnCells(SheetName, c1(Target.Row, 17), "項目名インデントを指定する時は、1～3を指定してください｡入力された値 = " & c1(Target.Row, 17).Text.ToString & vbCrLf &
-                    "強制的""" & intent & """に変更します。", sw, MessageBoxIcon.Warning)
-                    c1(Target.Row, 17).Value = intent
+                    "強制的""" & indent & """に変更します。", sw, MessageBoxIcon.Warning)
+                    c1(Target.Row, 17).Value = indent
                 End If
             End If
 

@@ -222,17 +222,17 @@ Module Module4_Utils
                         If Cells(idx, 9) <> "" Then
                             wkCodeArray = コード値指定内容照会(Cells(idx, 9))
                             If wkCodeArray(2) <> "" Then
-                                Dim zzz
-                                zzz = False
+                                Dim 既存グループあり
+                                既存グループあり = False
                                 ' A 中/小分類 whose 事前処理名 matches an earlier group opens no new group
                                 ' and is written into the latest group m. A 大分類 always opens one.
                                 For j = 1 To m
                                     If wkCodeArray(3) <> "大分類" And wkArray(j, 1, 2) = wkCodeArray(4) Then
-                                        zzz = True
+                                        既存グループあり = True
                                         Exit For
                                     End If
                                 Next
-                                If zzz = False Then
+                                If 既存グループあり = False Then
                                     m = m + 1
                                     wkArray(m, 1, 1) = wkCodeArray(1)
                                     wkArray(m, 1, 2) = wkCodeArray(4)
@@ -618,9 +618,9 @@ Module Module4_Utils
     ''' </summary>
     Public Function PkDir作成(ByRef mode) As Object
         Dim i, j
-        Dim wk三次元Dim(100, 2)
+        Dim wk変更内容Array(100, 2)
         Dim wkCnt As Object
-        Dim wkGAKUSEINO As Object
+        Dim wkPkDir As Object
         wkCnt = 0
         i = 10
         Do Until Cells(i, 4) = ""
@@ -632,41 +632,41 @@ Module Module4_Utils
 
 
         For j = 1 To wkCnt
-            ReDim wk三次元Dim(100, 2)
+            ReDim wk変更内容Array(100, 2)
             i = 10
             Do Until Cells(i, 4) = ""
                 ' Str puts a leading space before positive numbers, hence the Trim. Key orders
                 ' must run 1..count; a number above the count is never emitted.
                 If Trim(Cells(i, 5)) = Trim(Str(j)) Then
-                    wk三次元Dim(1, 1) = "■{prg_name}■"
-                    wk三次元Dim(1, 2) = キャメル変換(Cells(1, 3), False)
-                    wk三次元Dim(2, 1) = "■{item_name}■"
-                    wk三次元Dim(2, 2) = キャメル変換(Cells(i, 4), False)
-                    wk三次元Dim(3, 1) = "■{Item_name}■"
-                    wk三次元Dim(3, 2) = キャメル変換(Cells(i, 4), True)
+                    wk変更内容Array(1, 1) = "■{prg_name}■"
+                    wk変更内容Array(1, 2) = キャメル変換(Cells(1, 3), False)
+                    wk変更内容Array(2, 1) = "■{item_name}■"
+                    wk変更内容Array(2, 2) = キャメル変換(Cells(i, 4), False)
+                    wk変更内容Array(3, 1) = "■{Item_name}■"
+                    wk変更内容Array(3, 2) = キャメル変換(Cells(i, 4), True)
                     If mode = "ins_do" Then
                         ' In insert mode a sequence column is taken from a local variable instead
                         ' of a getter.
                         If Left(Cells(i, 10), 5) = "シーケンス" Then
-                            wkGAKUSEINO = wkGAKUSEINO & 文字列変換("■{item_name}■ + ""~"" + ", wk三次元Dim)
+                            wkPkDir = wkPkDir & 文字列変換("■{item_name}■ + ""~"" + ", wk変更内容Array)
                         Else
-                            wkGAKUSEINO = wkGAKUSEINO & 文字列変換("■{prg_name}■1.get■{Item_name}■() + ""~"" + ", wk三次元Dim)
+                            wkPkDir = wkPkDir & 文字列変換("■{prg_name}■1.get■{Item_name}■() + ""~"" + ", wk変更内容Array)
                         End If
                     ElseIf mode = "upd_do" Then
-                        wkGAKUSEINO = wkGAKUSEINO & 文字列変換("■{prg_name}■Form.get■{Item_name}■() + ""~"" + ", wk三次元Dim)
+                        wkPkDir = wkPkDir & 文字列変換("■{prg_name}■Form.get■{Item_name}■() + ""~"" + ", wk変更内容Array)
                     ElseIf mode = "updList_do" Then
-                        wkGAKUSEINO = wkGAKUSEINO & 文字列変換("■{prg_name}■.get■{Item_name}■() + ""~"" + ", wk三次元Dim)
+                        wkPkDir = wkPkDir & 文字列変換("■{prg_name}■.get■{Item_name}■() + ""~"" + ", wk変更内容Array)
                     ElseIf mode = "del_do" Then
-                        wkGAKUSEINO = wkGAKUSEINO & 文字列変換("■{item_name}■ + ""~"" + ", wk三次元Dim)
+                        wkPkDir = wkPkDir & 文字列変換("■{item_name}■ + ""~"" + ", wk変更内容Array)
                     End If
                 End If
                 i = i + 1
             Loop
         Next
-        If Len(wkGAKUSEINO) > 1 Then
-            wkGAKUSEINO = Left(wkGAKUSEINO, Len(wkGAKUSEINO) - Len(" + ""~"" + "))
+        If Len(wkPkDir) > 1 Then
+            wkPkDir = Left(wkPkDir, Len(wkPkDir) - Len(" + ""~"" + "))
         End If
-        Return wkGAKUSEINO
+        Return wkPkDir
 
     End Function
 
