@@ -23,7 +23,7 @@ Public Class Entity作成
         Dim A01_01_TblPKEntityItmsWK As Object
         Dim A01_06_getIdWk As Object
 
-        Dim A01_05_IdClass As Object
+        Dim A01_05_Objs As Object
 
         ' Each used row pairs a placeholder in column 1 with its replacement in column 2; row 0
         ' and column 0 are never filled.
@@ -57,10 +57,10 @@ Public Class Entity作成
         変換前Tbl(8, 2) = A01_01_TblPKEntityItmsWK
 
 
-        LrgmidsmlElements関連作成ForTbl(A01_05_IdClass, False)
+        LrgmidsmlElements関連作成ForTbl(A01_05_Objs, False)
 
         変換前Tbl(9, 1) = "■{01_05_Objs}■"
-        変換前Tbl(9, 2) = A01_05_IdClass
+        変換前Tbl(9, 2) = A01_05_Objs
 
         変換前Tbl(10, 1) = "■{import_PK}■"
         変換前Tbl(10, 2) = IIf(PKCount > 1, "import com.mireno.demo.entity.key." & Module4_Utils.キャメル変換(Cells(1, 3), True) & "PK;", "")
@@ -96,10 +96,10 @@ Public Class Entity作成
         Dim 変換前項目(100, 2) As Object
 
         Dim nowRow As Object
-        Dim preSetUpdDtWk As Object
+        Dim preSetInsDateWk As Object
         Dim PreSetUpdDate As Object
         Dim pkItemNameWk As Object
-        Dim pk_Xml_Item As Object
+        Dim pkZokusei As Object
         Dim PK_Item_name As Object
         Dim Arrayチェック As Object
 
@@ -107,7 +107,7 @@ Public Class Entity作成
         ''   各項目繰り返し
         ''---------------------------------------
         PreSetUpdDate = ""
-        preSetUpdDtWk = ""
+        preSetInsDateWk = ""
         A01_01_onPrePersistWK = ""
         A01_02_onPreUpdateWK = ""
         A01_03_EntityItmsWK = ""
@@ -188,7 +188,7 @@ Public Class Entity作成
                 変換前項目(1, 2) = Module4_Utils.キャメル変換(Cells(nowRow, 4), True)
 
                 'テンプレートを変換する
-                preSetUpdDtWk = hinagataグループ名指定のhinagata変換(hinagataEntity, "01_01_02_PreSetInsDate部品.txt", 変換前項目)
+                preSetInsDateWk = hinagataグループ名指定のhinagata変換(hinagataEntity, "01_01_02_PreSetInsDate部品.txt", 変換前項目)
             End If
 
             ' The insert and update date rows are found by the name in column 3. If several rows
@@ -222,7 +222,7 @@ Public Class Entity作成
                 If PKCountWk = 1 Then
 
                     'テーブル情報の設定
-                    pk_Xml_Item = 変換前I(7, 2)
+                    pkZokusei = 変換前I(7, 2)
                     ' Only the first key row's type and name are kept. getId uses them only when
                     ' there is exactly one key column.
                     PK_Item_name = Module4_Utils.キャメル変換(Cells(nowRow, 4), False)
@@ -268,7 +268,7 @@ Public Class Entity作成
         ' the composite template is used; with zero keys, keyItmArgs is empty.
         If PKCountWk = 1 Then
             変換前項目(1, 1) = "■{PK_zokusei}■"
-            変換前項目(1, 2) = pk_Xml_Item
+            変換前項目(1, 2) = pkZokusei
 
             変換前項目(2, 1) = "■{PK_item_name}■"
             変換前項目(2, 2) = PK_Item_name
@@ -291,15 +291,15 @@ Public Class Entity作成
         ''  置換後文字列の置換
         ''------------------------------
         変換前I(10, 1) = "■{01_01_PreSetInsDate}■"
-        変換前I(10, 2) = preSetUpdDtWk
+        変換前I(10, 2) = preSetInsDateWk
 
         変換前I(11, 1) = "■{01_01_PreSetUpdDate}■"
         変換前I(11, 2) = PreSetUpdDate
 
-        ' preSetUpdDtWk holds the PreSetInsDate fragment. onPrePersist is built if either date row
+        ' preSetInsDateWk holds the PreSetInsDate fragment. onPrePersist is built if either date row
         ' was found, but onPreUpdate only if the update date row was found. 変換前I still holds the
         ' last item row's values at this point.
-        If PreSetUpdDate <> "" Or preSetUpdDtWk <> "" Then
+        If PreSetUpdDate <> "" Or preSetInsDateWk <> "" Then
 
             A01_01_onPrePersistWK = hinagataグループ名指定のhinagata変換(hinagataEntity, "01_01_00_onPrePersist部品.txt", 変換前I) & vbCrLf
 
@@ -319,7 +319,7 @@ Public Class Entity作成
     Private Sub LrgmidsmlElements関連作成ForTbl(ByRef A01_05_ObjsWK As Object, ByRef ManyToOneFoundFlg As Object)
         Dim A01_05_連番 As Object
 
-        Dim width As Object
+        Dim 分類WK As Object
         Dim tableName As Object
 
         Dim lrgTimw As Object
@@ -356,9 +356,9 @@ Public Class Entity作成
             ' Key placeholders come from dbElement達マップ; table and item column values come from
             ' this second map for the same table name.
             dbElements = Module2_Consts.DbElement達マップ(tableName)
-            width = dbElement達マップ("分類WK")
+            分類WK = dbElement達マップ("分類WK")
 
-            If width = "大分類" Or width = "中分類" Or width = "小分類" Then
+            If 分類WK = "大分類" Or 分類WK = "中分類" Or 分類WK = "小分類" Then
                 ''------------------------------
                 ''  lrg 取得
                 ''------------------------------
@@ -384,7 +384,7 @@ Public Class Entity作成
 
             End If
 
-            If width = "中分類" Or width = "小分類" Then
+            If 分類WK = "中分類" Or 分類WK = "小分類" Then
                 ''------------------------------
                 ''  mid 取得
                 ''------------------------------
@@ -410,7 +410,7 @@ Public Class Entity作成
 
             End If
 
-            If width = "小分類" Then
+            If 分類WK = "小分類" Then
                 ''------------------------------
                 ''  sml 取得
                 ''------------------------------

@@ -4,7 +4,7 @@ Public Class Upload作成
         ' Index 0 is unused. Each row n holds a placeholder in (n, 1) and its replacement in (n,
         ' 2).
         Dim hinagata置き換え用ARR(100, 2) As Object
-        Dim ButtonText As Object
+        Dim 変換後 As Object
 
         hinagata置き換え用ARR = New Object(100, 2) {}
 
@@ -38,9 +38,9 @@ Public Class Upload作成
         hinagata置き換え用ARR(8, 2) = A01_02_SEQ_EntityItms
 
         ' Fills 01_00_TblUpload.txt with all eight placeholder pairs.
-        ButtonText = hinagataグループ名指定のhinagata変換(hinagataUpload, "01_00_TblUpload.txt", hinagata置き換え用ARR)
+        変換後 = hinagataグループ名指定のhinagata変換(hinagataUpload, "01_00_TblUpload.txt", hinagata置き換え用ARR)
 
-        フォルダ指定File出力("\作成先フォルダ\flutter-spring-mireno\src\main\java\com\mireno\demo\upload", hinagata置き換え用ARR(2, 2) & "Upload.java", ButtonText)
+        フォルダ指定File出力("\作成先フォルダ\flutter-spring-mireno\src\main\java\com\mireno\demo\upload", hinagata置き換え用ARR(2, 2) & "Upload.java", 変換後)
 
     End Sub
 
@@ -53,11 +53,11 @@ Public Class Upload作成
         Dim バイト As Object
         Dim ELEMENTS_CODE配列 As Object
         Dim keyWk As Object
-        Dim 必須項目Flg As Object
+        Dim DbELEMENTS項目Flg As Object
         Dim Date項目Flg As Object
         Dim チェックString As Object
         Dim hinagata置き換え用ARR(100, 2) As Object
-        Dim bihin置き換えARR As Object
+        Dim 部品置き換えARR As Object
         Dim チェック関数Map As New Scripting.Dictionary
         Dim チェック置き換えMap As New Scripting.Dictionary
         Dim map置き換えMapWk As Scripting.Dictionary
@@ -83,7 +83,7 @@ Public Class Upload作成
 
         i = 10
         Do While Cells(i, 4) <> ""
-            必須項目Flg = False
+            DbELEMENTS項目Flg = False
             map置き換えは = False
             Date項目Flg = False
             チェックString = ""
@@ -133,11 +133,11 @@ Public Class Upload作成
 
                     ELEMENTS_CODE配列 = Split(Cells(i, 9), ".")
 
-                    ' Four dot-separated parts (UBound 3) mark the row as required-element, and
+                    ' Four dot-separated parts (UBound 3) mark the row as a DbELEMENTS item, and
                     ' its checks are replaced below. Two parts (UBound 1) queue a Controller
                     ' element check; "X.Y" gives ELEMENTS_CODE "Y". Any other count adds neither.
                     If UBound(ELEMENTS_CODE配列) = 3 Then
-                        必須項目Flg = True
+                        DbELEMENTS項目Flg = True
                     ElseIf UBound(ELEMENTS_CODE配列) = 1 Then
                         map置き換えは = True
                         'Controllerの置き換え用のmap
@@ -172,12 +172,12 @@ Public Class Upload作成
                         End If
                     End If
                 End If
-                ' Slot 6 takes the annotations built above. For required-element rows it is
-                ' overwritten below, which drops any @NotBlank or @Size already collected.
+                ' Slot 6 takes the annotations built above. For DbELEMENTS rows it is
+                ' overwritten below, which drops any @NotBlank or @NotNull already collected.
                 hinagata置き換え用ARR(6, 1) = "■{Checks}■"
                 hinagata置き換え用ARR(6, 2) = チェックString
 
-                If 必須項目Flg = True Then
+                If DbELEMENTS項目Flg = True Then
                     If Trim(Left(UCase(Cells(i, 7)), 6)) = "BIGINT" Then
 
                         ' The required message is built from column 3 directly, not through
@@ -244,31 +244,31 @@ Public Class Upload作成
 
         ' Emits one import per annotation used, in the order first recorded.
         For Each keyWk In チェック関数Map
-            bihin置き換えARR = New Object(100, 2) {}
-            bihin置き換えARR(1, 1) = "■{validation}■"
-            bihin置き換えARR(1, 2) = keyWk
-            A01_01_importValidationsWK = 先頭以外に改行付加(A01_01_importValidationsWK) & hinagataグループ名指定のhinagata変換(hinagataUpload, "01_01_importValidation部品.txt", bihin置き換えARR)
+            部品置き換えARR = New Object(100, 2) {}
+            部品置き換えARR(1, 1) = "■{validation}■"
+            部品置き換えARR(1, 2) = keyWk
+            A01_01_importValidationsWK = 先頭以外に改行付加(A01_01_importValidationsWK) & hinagataグループ名指定のhinagata変換(hinagataUpload, "01_01_importValidation部品.txt", 部品置き換えARR)
         Next
 
         ' Emits one Controller element-check block per two-part element code.
         For Each keyWk In チェック置き換えMap
-            bihin置き換えARR = New Object(100, 2) {}
+            部品置き換えARR = New Object(100, 2) {}
 
             map置き換えMapWk = チェック置き換えMap(keyWk)
 
-            bihin置き換えARR(1, 1) = "■{ItmJpnName}■"
-            bihin置き換えARR(1, 2) = map置き換えMapWk("■{ItmJpnName}■")
+            部品置き換えARR(1, 1) = "■{ItmJpnName}■"
+            部品置き換えARR(1, 2) = map置き換えMapWk("■{ItmJpnName}■")
 
-            bihin置き換えARR(2, 1) = "■{Item_name}■"
-            bihin置き換えARR(2, 2) = map置き換えMapWk("■{Item_name}■")
+            部品置き換えARR(2, 1) = "■{Item_name}■"
+            部品置き換えARR(2, 2) = map置き換えMapWk("■{Item_name}■")
 
-            bihin置き換えARR(3, 1) = "■{item_name}■"
-            bihin置き換えARR(3, 2) = map置き換えMapWk("■{item_name}■")
+            部品置き換えARR(3, 1) = "■{item_name}■"
+            部品置き換えARR(3, 2) = map置き換えMapWk("■{item_name}■")
 
-            bihin置き換えARR(4, 1) = "■{ELEMENTS_CODE}■"
-            bihin置き換えARR(4, 2) = map置き換えMapWk("■{ELEMENTS_CODE}■")
+            部品置き換えARR(4, 1) = "■{ELEMENTS_CODE}■"
+            部品置き換えARR(4, 2) = map置き換えMapWk("■{ELEMENTS_CODE}■")
 
-            A01_03_isCheckElesWK = 先頭以外に改行付加(A01_03_isCheckElesWK) & hinagataグループ名指定のhinagata変換(hinagataUpload, "01_03_isCheckEle部品.txt", bihin置き換えARR)
+            A01_03_isCheckElesWK = 先頭以外に改行付加(A01_03_isCheckElesWK) & hinagataグループ名指定のhinagata変換(hinagataUpload, "01_03_isCheckEle部品.txt", 部品置き換えARR)
         Next
 
     End Sub
