@@ -5,7 +5,7 @@ Public Class JSP項目値作成
     ''' Returns an empty string when no branch applies.
     ''' </summary>
     Function JSP項目値作成(ByRef j, ByRef SRCH区分, ByRef KBN, ByRef DBコード項目Array)
-        Dim tmp_val1, val1, val2, val3, val4, val5, tag_name_t, wk, 属性長, val_fromto, tag_name_d, wk_title2, tmp_del, wk_width, tag_size, i, num_flg
+        Dim tmp_val1, val1, val2, val3, val4, val5, tag_name_t, wk, 属性長, データタイプ, tag_name_d, wk_title2, tmp_del, wk_width, tag_size, i, num_flg
         ' Indent prefixes for the th:block lines. tag_size is used for the hidden input placed
         ' inside a block.
         tmp_del = "			  "
@@ -55,11 +55,11 @@ Public Class JSP項目値作成
         C_CLASS_NAME = ""
         val3 = ""
         ' Looks up the field's check type (column 10) in constant rows 3 to 37, and the first
-        ' exact match wins. If nothing matches, val_fromto stays empty: no title is made and no
+        ' exact match wins. If nothing matches, データタイプ stays empty: no title is made and no
         ' input markup is added, only the label replacement.
         For i = 3 To 37
             If Cells(j, 10) = CellsForコンスタント(i, 1) Then
-                val_fromto = CellsForコンスタント(i, 8)
+                データタイプ = CellsForコンスタント(i, 8)
                 ' Either "○" in column 3 or column 4 marks the type as numeric, which later picks
                 ' the numeric FromTo template.
                 If CellsForコンスタント(i, 3) = "○" Or CellsForコンスタント(i, 4) = "○" Then
@@ -84,17 +84,17 @@ Public Class JSP項目値作成
             val3 = ""
             ' Only these check types produce a header cell. Any other type returns an empty string
             ' for title kinds.
-            If val_fromto = "通常項目01" Or
-                val_fromto = "年月日01" Or
-                val_fromto = "検索ラジオボタン・入力プルダウン" Or
-                val_fromto = "検索チェックボックス・入力プルダウン" Or
-                val_fromto = "検索プルダウン・入力ラジオボタン" Or
-                val_fromto = "検索ラジオボタン・入力ラジオボタン" Or
-                val_fromto = "検索プルダウン・入力プルダウン" Or
-                val_fromto = "検索・入力Ajax" Or
-                val_fromto = "メールアドレスの書式" Or
-                val_fromto = "ファイル" Or
-                val_fromto = "画像01" Then
+            If データタイプ = "通常項目01" Or
+                データタイプ = "年月日01" Or
+                データタイプ = "検索ラジオボタン・入力プルダウン" Or
+                データタイプ = "検索チェックボックス・入力プルダウン" Or
+                データタイプ = "検索プルダウン・入力ラジオボタン" Or
+                データタイプ = "検索ラジオボタン・入力ラジオボタン" Or
+                データタイプ = "検索プルダウン・入力プルダウン" Or
+                データタイプ = "検索・入力Ajax" Or
+                データタイプ = "メールアドレスの書式" Or
+                データタイプ = "ファイル" Or
+                データタイプ = "画像01" Then
 
                 If KBN = "タイトルTD" Then
                     val3 = hinagata_ListView_タイトルTD昇順降順(tag_name_t, 項目名日本語取得(j))
@@ -102,7 +102,7 @@ Public Class JSP項目値作成
                     ' "シーケンス" is five characters, so Left(...,5) catches every check type that
                     ' starts with it. Sequence fields and non-plain types get no type or digit
                     ' hint in the title.
-                    If val_fromto = "通常項目01" And Left(Cells(j, 10), 5) <> "シーケンス" Then
+                    If データタイプ = "通常項目01" And Left(Cells(j, 10), 5) <> "シーケンス" Then
                         ' The digit hint is left out when 属性長 is "0" or blank.
                         val3 = hinagata_ListView_タイトルTD(項目名日本語取得(j), IIf(val2 = True, 必須表示取得(), ""), Cells(j, 10), IIf(属性長 = "0" Or 属性長 = "", "", 文字桁表示取得(属性長, val1)))
                     Else
@@ -116,7 +116,7 @@ Public Class JSP項目値作成
                         val3 = hinagata_ListView_タイトルTD(項目名日本語取得(j), "", "", "")
                         '20210825 start end
 
-                    ElseIf val_fromto = "通常項目01" And Left(Cells(j, 10), 5) <> "シーケンス" Then
+                    ElseIf データタイプ = "通常項目01" And Left(Cells(j, 10), 5) <> "シーケンス" Then
                         val3 = hinagata_ListView_タイトルTD(項目名日本語取得(j), IIf(val2 = True, 必須表示取得(), ""), Cells(j, 10), IIf(属性長 = "0" Or 属性長 = "", "", 文字桁表示取得(属性長, val1)))
 
                     Else
@@ -202,7 +202,7 @@ Public Class JSP項目値作成
                 End If
             End If
 
-            If val_fromto = "通常項目01" Then
+            If データタイプ = "通常項目01" Then
 
                 ' Val gives 0 for a non-numeric length. Text or varchar fields longer than 100 use
                 ' template 02 on non-search screens, and shorter ones fall through to template 01
@@ -367,7 +367,7 @@ Public Class JSP項目値作成
                     End If
                 End If
             Else
-                If val_fromto = "検索ラジオボタン・入力プルダウン" Then
+                If データタイプ = "検索ラジオボタン・入力プルダウン" Then
                     ' A non-empty element 2 of the lookup means the code list comes from the
                     ' database, and element 4 is then handed to the DB dropdown. Radio or checkbox
                     ' search cannot use DB codes. The error is written through MsgAndFile, but
@@ -450,7 +450,7 @@ Public Class JSP項目値作成
                         End If
 
                     End If
-                ElseIf val_fromto = "検索チェックボックス・入力プルダウン" Then
+                ElseIf データタイプ = "検索チェックボックス・入力プルダウン" Then
                     ' Same DB-code restriction as radio search. The lookup result still picks DB
                     ' or fixed dropdowns for entry.
                     tmp_val1 = コード値指定内容照会(Cells(j, 9))
@@ -521,7 +521,7 @@ Public Class JSP項目値作成
 
                     End If
 
-                ElseIf val_fromto = "検索プルダウン・入力ラジオボタン" Then
+                ElseIf データタイプ = "検索プルダウン・入力ラジオボタン" Then
                     ' Radio entry cannot use DB codes. A dropdown search on this type may still
                     ' use them.
                     tmp_val1 = コード値指定内容照会(Cells(j, 9))
@@ -585,7 +585,7 @@ Public Class JSP項目値作成
                             End If
                         End If
                     End If
-                ElseIf val_fromto = "検索ラジオボタン・入力ラジオボタン" Then
+                ElseIf データタイプ = "検索ラジオボタン・入力ラジオボタン" Then
                     tmp_val1 = コード値指定内容照会(Cells(j, 9))
                     If tmp_val1(2) <> "" Then
 
@@ -621,8 +621,8 @@ Public Class JSP項目値作成
                         'th:if="{mode == 'ins'}入れない-end
                     End If
 
-                ElseIf val_fromto = "検索プルダウン・入力プルダウン" Or
-                    val_fromto = "検索・入力Ajax" Then
+                ElseIf データタイプ = "検索プルダウン・入力プルダウン" Or
+                    データタイプ = "検索・入力Ajax" Then
 
                     ' Dropdown and Ajax types are the only ones allowed to use DB codes, so no
                     ' error is raised here.
@@ -688,7 +688,7 @@ Public Class JSP項目値作成
                         End If
                     End If
 
-                ElseIf val_fromto = "メールアドレスの書式" Then
+                ElseIf データタイプ = "メールアドレスの書式" Then
                     ' E-mail follows the text-field key-row rules. LAV key rows are hidden, and AV
                     ' key rows are editable only in insert mode.
                     If KBN <> "AV" Or Cells(j, 5) = "" Then
@@ -713,12 +713,12 @@ Public Class JSP項目値作成
 
                     End If
 
-                ElseIf val_fromto = "画像01" Then
+                ElseIf データタイプ = "画像01" Then
                     ' Image and file templates get every KBN as is, with no key-row or insert-mode
                     ' split made here.
                     val3 = val3 & hinagata_画像01(KBN, wk_title2, tag_name_t, "", wk, 主キー列作成(""), w_intLen2, wk_width, val2, val4)
 
-                ElseIf val_fromto = "ファイル" Then
+                ElseIf データタイプ = "ファイル" Then
                     val3 = val3 & hinagata_ファイル(KBN, wk_title2, tag_name_t, "", wk, 主キー列作成(""), w_intLen2, wk_width, val2, val4)
 
                 End If

@@ -7,8 +7,8 @@ Public Class Mail作成
 	''' </summary>
 	Sub Mail作成()
 
-		Dim sqlids As Object
-		Dim i As Object
+		Dim メール本文 As Object
+		Dim キャメルテーブル As Object
 		Dim WK(,) As Object
 		Dim DETAILS, DETAILS_ForParent As Object
 
@@ -17,7 +17,7 @@ Public Class Mail作成
 
 		ReDim WK(100, 2)
 
-		i = キャメル変換(Cells(1, 3), False)
+		キャメルテーブル = キャメル変換(Cells(1, 3), False)
 
 		WK(1, 1) = "■{TITLE}■"
 		WK(1, 2) = Trim(UCase(Cells(2, 3)))
@@ -31,15 +31,15 @@ Public Class Mail作成
 		WK(3, 2) = DETAILS_ForParent
 
 
-		sqlids = hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail.txt", WK)
+		メール本文 = hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail.txt", WK)
 		フォルダ指定File出力("\作成先フォルダ\flutter-spring-mireno\src\main\resources\templates\mail\members\admin", _
-															 i & UCase(Trim(Cells(1, 15))) & "InsMail.txt", sqlids)
+															 キャメルテーブル & UCase(Trim(Cells(1, 15))) & "InsMail.txt", メール本文)
 
 		' The child file is written only when at least one row reached the parent block.
 		If DETAILS_ForParent <> "" Then
-			sqlids = hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail_Child.txt", WK)
+			メール本文 = hinagataグループ名指定のhinagata変換(hinagataResourcesMail, "hinagata_mail_Child.txt", WK)
 			フォルダ指定File出力("\作成先フォルダ\flutter-spring-mireno\src\main\resources\templates\mail\members\admin", _
-																 i & UCase(Trim(Cells(1, 15))) & "InsMailForParent.txt", sqlids)
+																 キャメルテーブル & UCase(Trim(Cells(1, 15))) & "InsMailForParent.txt", メール本文)
 		End If
 
 	End Sub

@@ -1,18 +1,18 @@
 Public Class RegisterList作成
 
     Public Sub RegisterList作成()
-        Dim FldNo, Fld定義, j, htmSrc, s, LineNo, htmSrc1, htmSrc2, DBコード配列, x, y, z, Gyo, ImgFile一覧
+        Dim FldNo, Fld定義, キャメルテーブル, htmSrc, s, LineNo, htmSrc1, htmSrc2, DBコード配列, x, y, z, Gyo, 画像ファイルあり
 
-        j = キャメル変換(Cells(1, 3), False)
+        キャメルテーブル = キャメル変換(Cells(1, 3), False)
 
-        ImgFile一覧 = 画像項目ファイル項目あり()
+        画像ファイルあり = 画像項目ファイル項目あり()
 
         Dim basJsp As New JSP項目値作成
 
         'THは項目数に応じて2段にする。
-        '1段あたりの項目数変数　x
+        '作表行数　x
         '全体の項目数（データ項目＋操作列）　y
-        '作表行数　z を求める。
+        '1段あたりの項目数変数　z を求める。
 
         y = UBound(C_idxRegister表示項目順配列)
 
@@ -149,9 +149,9 @@ Public Class RegisterList作成
 
         '２つのhtmソースを統合してArea定義部分を生成---------------------
 
-        htmSrc = hinagata_RegisterList作成(UCase(Cells(2, 3)), j, s, htmSrc1, htmSrc2, ImgFile一覧)
+        htmSrc = hinagata_RegisterList作成(UCase(Cells(2, 3)), キャメルテーブル, s, htmSrc1, htmSrc2, 画像ファイルあり)
 
-        フォルダ指定File出力("\作成先フォルダ\flutter-spring-mireno\src\main\resources\templates\members\admin\" & j, j & "RegisterList.html", htmSrc)
+        フォルダ指定File出力("\作成先フォルダ\flutter-spring-mireno\src\main\resources\templates\members\admin\" & キャメルテーブル, キャメルテーブル & "RegisterList.html", htmSrc)
 
         basJsp = Nothing
     End Sub
