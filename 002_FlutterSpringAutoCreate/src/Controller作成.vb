@@ -21,7 +21,7 @@ Partial Public Class Controller作成
         Module2_Consts.DbElementPackageEntitysMap = CreateObject("Scripting.Dictionary")
 
         Dim LrgmidsmlPackageEntitysStrForTblController As Object
-        Dim checkAndEditLrgmidsmlForControllerForTblController As Object
+        Dim AutowiredDbElements_02_04 As Object
         Dim DbEleAryFirstForComm As Object
         Dim DbEleArysForTblController As Object
         Dim DbEleAryFormSet As Object
@@ -30,43 +30,43 @@ Partial Public Class Controller作成
         Dim int_I_func_02_10_code As Object
         Dim _02_10_02_I_PLUS_func_code As Object
         Dim checkAndEditLrgmidsmlFor_02_11_code As Object
-        Dim Dbele_checkAndEditLrgmidsmlFor_02_sub As Object
+        Dim checkAndEditLrgmidsmlFor_02_16_method As Object
         Dim checkAndEditLrgmidsmlFor_02_17_00_method As Object
-        Dim eleFirstWhereArgs As Object
-        Dim keyItmArgs_02_17_02_isCheck As Object
-        Dim DbEleArysAtrbToEntityItms As Object
+        Dim flgsTrue_02_17_01 As Object
+        Dim isCheck_02_17_02 As Object
+        Dim DbEleArys_02_17_03 As Object
         Dim LrgMidSmlObjEmptys_02_20_00 As Object
         Dim checkAndEditLrgmidsmlFor_02_21_code As Object
         Dim DbEleAryFirst_02_23 As Object
         Dim DbEleArys_02_24 As Object
-        Dim DbEleAryFormSet_do_TblController As Object
+        Dim DbEleAryFormSet_02_25 As Object
         Dim isCheck_02_26_02 As Object
         Dim DbEleArys_02_26_03 As Object
         Dim checkAndEditLrgmidsmlFor_02_28_code As Object
         Dim OtherObjNamesCopyToCsv As Object
-        Dim insListO_checkPkForIns_do As Object
+        Dim checkPkForInsList_do_02_33 As Object
         Dim checkPkForIns_do_02_35 As Object
         Dim EleName As Object
-        Dim insListO_checkPkForIns_do_method As Object
+        Dim checkPkForMethod_02_34 As Object
         Dim checkPkDupliForInsList_do As Object
         Dim int_I_func_02_10_code_sub As Object
         Dim _02_10_02_I_PLUS_func_code_sub As Object
         ' Every argument before the final flag receives a generated code fragment. The fragments
-        ' are only read after this call returns, when they are copied into rows 5 to 30.
-        LrgmidsmlElements関連作成ForTblController(LrgmidsmlPackageEntitysStrForTblController, checkAndEditLrgmidsmlForControllerForTblController, DbEleAryFirstForComm, DbEleArysForTblController, DbEleAryFormSet, checkAndEditLrgmidsmlFor_02_08_code, checkAndEditLrgmidsmlFor_02_09_code_sub, int_I_func_02_10_code, _02_10_02_I_PLUS_func_code, checkAndEditLrgmidsmlFor_02_11_code, Dbele_checkAndEditLrgmidsmlFor_02_sub, checkAndEditLrgmidsmlFor_02_17_00_method, eleFirstWhereArgs, keyItmArgs_02_17_02_isCheck, DbEleArysAtrbToEntityItms, LrgMidSmlObjEmptys_02_20_00, checkAndEditLrgmidsmlFor_02_21_code, DbEleAryFirst_02_23, DbEleArys_02_24, DbEleAryFormSet_do_TblController, isCheck_02_26_02, DbEleArys_02_26_03, checkAndEditLrgmidsmlFor_02_28_code, OtherObjNamesCopyToCsv, insListO_checkPkForIns_do, checkPkForIns_do_02_35, insListO_checkPkForIns_do_method, checkPkDupliForInsList_do, int_I_func_02_10_code_sub, _02_10_02_I_PLUS_func_code_sub, False)
+        ' are only read after this call returns, when they are copied into arrayCopy below.
+        LrgmidsmlElements関連作成ForTblController(LrgmidsmlPackageEntitysStrForTblController, AutowiredDbElements_02_04, DbEleAryFirstForComm, DbEleArysForTblController, DbEleAryFormSet, checkAndEditLrgmidsmlFor_02_08_code, checkAndEditLrgmidsmlFor_02_09_code_sub, int_I_func_02_10_code, _02_10_02_I_PLUS_func_code, checkAndEditLrgmidsmlFor_02_11_code, checkAndEditLrgmidsmlFor_02_16_method, checkAndEditLrgmidsmlFor_02_17_00_method, flgsTrue_02_17_01, isCheck_02_17_02, DbEleArys_02_17_03, LrgMidSmlObjEmptys_02_20_00, checkAndEditLrgmidsmlFor_02_21_code, DbEleAryFirst_02_23, DbEleArys_02_24, DbEleAryFormSet_02_25, isCheck_02_26_02, DbEleArys_02_26_03, checkAndEditLrgmidsmlFor_02_28_code, OtherObjNamesCopyToCsv, checkPkForInsList_do_02_33, checkPkForIns_do_02_35, checkPkForMethod_02_34, checkPkDupliForInsList_do, int_I_func_02_10_code_sub, _02_10_02_I_PLUS_func_code_sub, False)
         ' ReDim without Preserve resets every cell to Empty. Rows skipped by a later edit
         ' therefore stay Empty rather than keeping stale text.
         ReDim arrayCopy(RowMax, ColMax)
 
         Dim keyItms As Object
-        Dim tblController_02_04_isSkipVals As Object
-        Dim tblController_02_06_isSkipCommController_seq As Object
-        Dim updArgsForMethod As Object
+        Dim PKeySeqLen_02_02 As Object
+        Dim AutowiredSeq_02_03 As Object
+        Dim UploadItems_02_12 As Object
         Dim tblController_02_13_01_SeqKeyItm As Object
         Dim keyItmSeq_02_13 As Object
-        Dim tblController_02_06_isSkipCommController_KeyItmVals As Object
+        Dim registerArgs_02_14_00 As Object
         Dim tblPrgame_02_15 As Object
-        Dim OtherObjNamesCopyToCsvForUpd As Object
+        Dim tblPrgameInsDo_02_15 As Object
         Dim prmCommentOKeyItms As Object
         Dim reqPrmKeyItems As Object
         Dim PrmKeyItmArgs As Object
@@ -79,23 +79,23 @@ Partial Public Class Controller作成
         Dim ArgLsts As Object
         Dim keyItmValuesForMsg As Object
         Dim keyItmValuesForMsgUpd As Object
-        Dim tblController_02_06_isSkipCommController_KeyItmArgs As Object
+        Dim keyItmArgs As Object
         Dim keyItmFirst As Object
         Dim keyItmArgsForLogger As Object
         Dim tblRyakusho As Object
-        Dim tblController_02_09_getUpdList_do_method As Object
-        Dim tblController_02_13_04_checkPkForUpd_do As Object
-        Dim PramsPassword As Object
-        Dim tblController_02_14_01_insList_NASHIMOARI1 As Object
-        Dim tblController_02_14_01_insList_NASHIMOARI2 As Object
-        Dim tblController_02_14_01_insList_NASHIMOARI3 As Object
-        Dim tblController_02_14_01_insList_NASHIMOARI4s_do As Object
-        Dim tblController_02_14_01_insList_NASHIMOARI5s_do As Object
-        Dim tblController_02_14_01_insList_NASHIMOARI6 As Object
-        Dim tblController_02_14_01_insList_NASHIMOARI7 As Object
-        Dim tblController_02_14_01_insList_NASHIMOARI8s_do As Object
-        Dim tblController_02_14_01_insList_NASHIMOARI9s_do As Object
-        Dim tblControler_02_50_delete_FileItems_From_modelMap As Object
+        Dim checkPkForUpdList_do_02_36 As Object
+        Dim checkPkForUpd_do_02_39 As Object
+        Dim makePassword_02_40 As Object
+        Dim insList_NASHIMOARI1 As Object
+        Dim insList_NASHIMOARI2 As Object
+        Dim insList_NASHIMOARI3_02_41 As Object
+        Dim insList_NASHIMOARI4s_02_42 As Object
+        Dim insList_NASHIMOARI5s_02_43 As Object
+        Dim insList_NASHIMOARI6_02_44 As Object
+        Dim insList_NASHIMOARI7_02_45 As Object
+        Dim insList_NASHIMOARI8s_02_46 As Object
+        Dim insList_NASHIMOARI9s_02_47 As Object
+        Dim delete_FileItems_From_modelMap_02_51_00 As Object
 
 
         ' Rows 1 and 2 differ only in the case of the first letter of the token. The same sheet
@@ -115,7 +115,7 @@ Partial Public Class Controller作成
         arrayCopy(5, 1) = "■{02_01_00_LrgMidSmlPackageEntitys}■"
         arrayCopy(5, 2) = LrgmidsmlPackageEntitysStrForTblController
         arrayCopy(6, 1) = "■{02_04_AutowiredDbElements}■"
-        arrayCopy(6, 2) = checkAndEditLrgmidsmlForControllerForTblController
+        arrayCopy(6, 2) = AutowiredDbElements_02_04
         arrayCopy(7, 1) = "■{02_05_GetDbEleAryFirst}■"
         arrayCopy(7, 2) = DbEleAryFirstForComm
 
@@ -150,19 +150,19 @@ Partial Public Class Controller作成
         arrayCopy(17, 2) = checkAndEditLrgmidsmlFor_02_11_code
 
         arrayCopy(18, 1) = "■{02_16_checkAndEditLrgmidsmlForMethod}■"
-        arrayCopy(18, 2) = Dbele_checkAndEditLrgmidsmlFor_02_sub
+        arrayCopy(18, 2) = checkAndEditLrgmidsmlFor_02_16_method
 
         arrayCopy(19, 1) = "■{02_17_00_checkAndEditLrgmidsmlForMethod}■"
         arrayCopy(19, 2) = checkAndEditLrgmidsmlFor_02_17_00_method
 
         arrayCopy(20, 1) = "■{02_17_01_00_flgsTrue}■"
-        arrayCopy(20, 2) = eleFirstWhereArgs
+        arrayCopy(20, 2) = flgsTrue_02_17_01
 
         arrayCopy(21, 1) = "■{02_17_02_isCheck}■"
-        arrayCopy(21, 2) = keyItmArgs_02_17_02_isCheck
+        arrayCopy(21, 2) = isCheck_02_17_02
 
         arrayCopy(22, 1) = "■{02_17_03_GetDbEleArysk}■"
-        arrayCopy(22, 2) = DbEleArysAtrbToEntityItms
+        arrayCopy(22, 2) = DbEleArys_02_17_03
 
         arrayCopy(23, 1) = "■{02_20_00_LrgMidSmlObjEmptys}■"
         arrayCopy(23, 2) = LrgMidSmlObjEmptys_02_20_00
@@ -177,7 +177,7 @@ Partial Public Class Controller作成
         arrayCopy(26, 2) = DbEleArys_02_24
 
         arrayCopy(27, 1) = "■{02_25_GetDbEleAryFormSet}■"
-        arrayCopy(27, 2) = DbEleAryFormSet_do_TblController
+        arrayCopy(27, 2) = DbEleAryFormSet_02_25
 
         arrayCopy(28, 1) = "■{02_26_02_isCheck}■"
         arrayCopy(28, 2) = isCheck_02_26_02
@@ -186,7 +186,7 @@ Partial Public Class Controller作成
         arrayCopy(30, 1) = "■{02_28_checkAndEditLrgmidsmlFor}■"
         arrayCopy(30, 2) = checkAndEditLrgmidsmlFor_02_28_code
 
-        項目関連作成ForTblController(keyItms, tblController_02_04_isSkipVals, tblController_02_06_isSkipCommController_seq, updArgsForMethod, tblController_02_13_01_SeqKeyItm, keyItmSeq_02_13, tblController_02_06_isSkipCommController_KeyItmVals, tblPrgame_02_15, OtherObjNamesCopyToCsvForUpd, prmCommentOKeyItms, reqPrmKeyItems, PrmKeyItmArgs, PrmKeyItmVals, PrmKeyItmValsForFlutter, updArgsForTblController, OtherCopyPropertiesFromForm, OtherCopyToListItms, WhereMapValsForFindRyakusho, ArgLsts, OtherObjNamesCopyToCsv, keyItmValuesForMsg, keyItmValuesForMsgUpd, tblController_02_06_isSkipCommController_KeyItmArgs, keyItmFirst, keyItmArgsForLogger, tblRyakusho, tblController_02_09_getUpdList_do_method, EleName, tblController_02_13_04_checkPkForUpd_do, PramsPassword, tblController_02_14_01_insList_NASHIMOARI1, tblController_02_14_01_insList_NASHIMOARI2, tblController_02_14_01_insList_NASHIMOARI3, tblController_02_14_01_insList_NASHIMOARI4s_do, tblController_02_14_01_insList_NASHIMOARI5s_do, tblController_02_14_01_insList_NASHIMOARI6, tblController_02_14_01_insList_NASHIMOARI7, tblController_02_14_01_insList_NASHIMOARI8s_do, tblController_02_14_01_insList_NASHIMOARI9s_do, False, tblControler_02_50_delete_FileItems_From_modelMap)
+        項目関連作成ForTblController(keyItms, PKeySeqLen_02_02, AutowiredSeq_02_03, UploadItems_02_12, tblController_02_13_01_SeqKeyItm, keyItmSeq_02_13, registerArgs_02_14_00, tblPrgame_02_15, tblPrgameInsDo_02_15, prmCommentOKeyItms, reqPrmKeyItems, PrmKeyItmArgs, PrmKeyItmVals, PrmKeyItmValsForFlutter, updArgsForTblController, OtherCopyPropertiesFromForm, OtherCopyToListItms, WhereMapValsForFindRyakusho, ArgLsts, OtherObjNamesCopyToCsv, keyItmValuesForMsg, keyItmValuesForMsgUpd, keyItmArgs, keyItmFirst, keyItmArgsForLogger, tblRyakusho, checkPkForUpdList_do_02_36, EleName, checkPkForUpd_do_02_39, makePassword_02_40, insList_NASHIMOARI1, insList_NASHIMOARI2, insList_NASHIMOARI3_02_41, insList_NASHIMOARI4s_02_42, insList_NASHIMOARI5s_02_43, insList_NASHIMOARI6_02_44, insList_NASHIMOARI7_02_45, insList_NASHIMOARI8s_02_46, insList_NASHIMOARI9s_02_47, False, delete_FileItems_From_modelMap_02_51_00)
 
         ' Rows 31 onward read values produced by the field-related call just above, so they must
         ' stay after it.
@@ -197,13 +197,13 @@ Partial Public Class Controller作成
         arrayCopy(32, 2) = "10"
 
         arrayCopy(33, 1) = "■{02_02_PKeySeqLen}■"
-        arrayCopy(33, 2) = tblController_02_04_isSkipVals
+        arrayCopy(33, 2) = PKeySeqLen_02_02
 
         arrayCopy(34, 1) = "■{02_03_AutowiredSeq}■"
-        arrayCopy(34, 2) = tblController_02_06_isSkipCommController_seq
+        arrayCopy(34, 2) = AutowiredSeq_02_03
 
         arrayCopy(35, 1) = "■{02_12_UploadItems}■"
-        arrayCopy(35, 2) = updArgsForMethod
+        arrayCopy(35, 2) = UploadItems_02_12
 
 
         arrayCopy(36, 1) = "■{02_13_01_SeqKeyItm}■"
@@ -214,13 +214,13 @@ Partial Public Class Controller作成
 
 
         arrayCopy(38, 1) = "■{02_14_00_registerArgs}■"
-        arrayCopy(38, 2) = tblController_02_06_isSkipCommController_KeyItmVals
+        arrayCopy(38, 2) = registerArgs_02_14_00
 
         arrayCopy(39, 1) = "■{02_15_getTblPrgame}■"
         arrayCopy(39, 2) = tblPrgame_02_15
 
         arrayCopy(40, 1) = "■{02_15_getTblPrgameInsDo}■"
-        arrayCopy(40, 2) = OtherObjNamesCopyToCsvForUpd
+        arrayCopy(40, 2) = tblPrgameInsDo_02_15
 
         arrayCopy(41, 1) = "■{02_18_prmCommentKeyItms}■"
         arrayCopy(41, 2) = prmCommentOKeyItms
@@ -256,7 +256,7 @@ Partial Public Class Controller作成
 
 
         arrayCopy(51, 1) = "■{keyItmArgs}■"
-        arrayCopy(51, 2) = tblController_02_06_isSkipCommController_KeyItmArgs
+        arrayCopy(51, 2) = keyItmArgs
 
 
         arrayCopy(52, 1) = "■{keyItmFirst}■"
@@ -273,18 +273,18 @@ Partial Public Class Controller作成
         arrayCopy(56, 2) = OtherObjNamesCopyToCsv
 
         arrayCopy(57, 1) = "■{02_33_checkPkForInsList_do}■"
-        arrayCopy(57, 2) = insListO_checkPkForIns_do
+        arrayCopy(57, 2) = checkPkForInsList_do_02_33
 
 
         arrayCopy(58, 1) = "■{02_34_checkPkForMethod}■"
-        arrayCopy(58, 2) = insListO_checkPkForIns_do_method
+        arrayCopy(58, 2) = checkPkForMethod_02_34
 
 
         arrayCopy(59, 1) = "■{02_35_checkPkForIns_do}■"
         arrayCopy(59, 2) = checkPkForIns_do_02_35
 
         arrayCopy(60, 1) = "■{02_36_checkPkForUpdList_do}■"
-        arrayCopy(60, 2) = tblController_02_09_getUpdList_do_method
+        arrayCopy(60, 2) = checkPkForUpdList_do_02_36
 
         arrayCopy(61, 1) = "■{02_37_EleName}■"
         arrayCopy(61, 2) = EleName
@@ -293,7 +293,7 @@ Partial Public Class Controller作成
         arrayCopy(62, 2) = checkPkDupliForInsList_do
 
         arrayCopy(63, 1) = "■{02_39_checkPkForUpd_do}■"
-        arrayCopy(63, 2) = tblController_02_13_04_checkPkForUpd_do
+        arrayCopy(63, 2) = checkPkForUpd_do_02_39
 
 
         arrayCopy(64, 1) = "■{02_10_int_I_ListUpdSub}■"
@@ -302,33 +302,33 @@ Partial Public Class Controller作成
         arrayCopy(65, 2) = _02_10_02_I_PLUS_func_code_sub
 
         arrayCopy(66, 1) = "■{02_40_makePassword}■"
-        arrayCopy(66, 2) = PramsPassword
+        arrayCopy(66, 2) = makePassword_02_40
 
         arrayCopy(67, 1) = "■{02_40_02_makePassword}■"
-        arrayCopy(67, 2) = 左側タブを増やす(PramsPassword, 1)
+        arrayCopy(67, 2) = 左側タブを増やす(makePassword_02_40, 1)
 
         arrayCopy(68, 1) = "■{inslist_NASHIMOARI1}■"
-        arrayCopy(68, 2) = tblController_02_14_01_insList_NASHIMOARI1
+        arrayCopy(68, 2) = insList_NASHIMOARI1
 
         arrayCopy(69, 1) = "■{inslist_NASHIMOARI2}■"
-        arrayCopy(69, 2) = tblController_02_14_01_insList_NASHIMOARI2
+        arrayCopy(69, 2) = insList_NASHIMOARI2
 
         arrayCopy(70, 1) = "■{02_41_inslist_NASHIMOARI3}■"
-        arrayCopy(70, 2) = tblController_02_14_01_insList_NASHIMOARI3
+        arrayCopy(70, 2) = insList_NASHIMOARI3_02_41
         arrayCopy(71, 1) = "■{02_42_inslist_NASHIMOARI4s}■"
-        arrayCopy(71, 2) = tblController_02_14_01_insList_NASHIMOARI4s_do
+        arrayCopy(71, 2) = insList_NASHIMOARI4s_02_42
         arrayCopy(72, 1) = "■{02_43_inslist_NASHIMOARI5s}■"
-        arrayCopy(72, 2) = tblController_02_14_01_insList_NASHIMOARI5s_do
+        arrayCopy(72, 2) = insList_NASHIMOARI5s_02_43
         arrayCopy(73, 1) = "■{02_44_inslist_NASHIMOARI6}■"
-        arrayCopy(73, 2) = tblController_02_14_01_insList_NASHIMOARI6
+        arrayCopy(73, 2) = insList_NASHIMOARI6_02_44
         arrayCopy(74, 1) = "■{02_45_inslist_NASHIMOARI7}■"
-        arrayCopy(74, 2) = tblController_02_14_01_insList_NASHIMOARI7
+        arrayCopy(74, 2) = insList_NASHIMOARI7_02_45
         arrayCopy(75, 1) = "■{02_46_inslist_NASHIMOARI8s}■"
-        arrayCopy(75, 2) = tblController_02_14_01_insList_NASHIMOARI8s_do
+        arrayCopy(75, 2) = insList_NASHIMOARI8s_02_46
         arrayCopy(76, 1) = "■{02_47_inslist_NASHIMOARI9s}■"
-        arrayCopy(76, 2) = tblController_02_14_01_insList_NASHIMOARI9s_do
+        arrayCopy(76, 2) = insList_NASHIMOARI9s_02_47
         arrayCopy(77, 1) = "■{02_44_inslist_NASHIMOARI6_1TabPlus}■"
-        arrayCopy(77, 2) = 左側タブを増やす(tblController_02_14_01_insList_NASHIMOARI6, 1)
+        arrayCopy(77, 2) = 左側タブを増やす(insList_NASHIMOARI6_02_44, 1)
 
         ' Row 78 renders a sub-template against this table as it stands now. Its label is set
         ' first, and its value is "" until the render finishes. Rows 79 to 83 are still Empty at
@@ -363,7 +363,7 @@ Partial Public Class Controller作成
         End If
 
         arrayCopy(83, 1) = "■{02_51_00_Delete_FileItems_From_modelMap}■"
-        arrayCopy(83, 2) = tblControler_02_50_delete_FileItems_From_modelMap
+        arrayCopy(83, 2) = delete_FileItems_From_modelMap_02_51_00
 
 
         ' The three renders reuse hinagataResult and the same finished table. Each file is written
