@@ -39,15 +39,15 @@ Public Class FlutterAmendViewとRegisterView作成
 
 
         Dim widgetText2 As Object = ""
-        Dim outText As Object
+        Dim dbCodeItemAry As Object
 
         ''DBのコード名、Item名項目配列の作成
-        outText = DBコード項目Array作成(C_idx検索後表示項目順配列, "", "AV")
+        dbCodeItemAry = DBコード項目Array作成(C_idx検索後表示項目順配列, "", "AV")
 
         For idxI As Object = 1 To UBound(C_idx検索後表示項目順配列)
             idx検索後item = C_idx検索後表示項目順配列(idxI)
             ''idx 検索後表示項目順配列 の項目数分ループする
-            widgetText2 = widgetText2 & DBWork.Flutter_hinagata_出力行(idx検索後item, "", "AV", outText)
+            widgetText2 = widgetText2 & DBWork.Flutter_hinagata_出力行(idx検索後item, "", "AV", dbCodeItemAry)
         Next
 
         Dim modelText(1, 2) As Object

@@ -6,7 +6,7 @@ Public Class FlutterDetailView作成
 
         Dim prgName As Object
 
-        Dim maxCntrl As Object
+        Dim pkeyOrderMax As Object
 
         Dim DBWork As FlutterWidgets項目作成
 
@@ -28,14 +28,14 @@ Public Class FlutterDetailView作成
         ' the key order number, and the largest one sets the array size. For example, numbers 1
         ' and 2 give DBkey(2), with slot 0 unused.
         idxW行 = 10
-        maxCntrl = 0
+        pkeyOrderMax = 0
         Do Until Cells(idxW行, 4) = ""
-            If Cells(idxW行, 5) <> "" AndAlso Cells(idxW行, 5) > maxCntrl Then
-                maxCntrl = CInt(Cells(idxW行, 5))
+            If Cells(idxW行, 5) <> "" AndAlso Cells(idxW行, 5) > pkeyOrderMax Then
+                pkeyOrderMax = CInt(Cells(idxW行, 5))
             End If
             idxW行 = idxW行 + 1
         Loop
-        ReDim DBkey(maxCntrl)
+        ReDim DBkey(pkeyOrderMax)
 
         idxW行 = 10
         Do Until Cells(idxW行, 4) = ""
@@ -73,24 +73,24 @@ Public Class FlutterDetailView作成
             検索Stringうんぬん = Left(検索Stringうんぬん, Len(検索Stringうんぬん) - Len(vbCrLf))
         End If
 
-        Dim ims As Object = ""
+        Dim detailWidgetsText As Object = ""
 
-        Dim outText As Object
+        Dim dbCodeItemAry As Object
 
         ''DBのコード名、Item名項目配列の作成
-        outText = DBコード項目Array作成(C_idx検索後表示項目順配列, "", "DV")
+        dbCodeItemAry = DBコード項目Array作成(C_idx検索後表示項目順配列, "", "DV")
         For idxOWItemLoop As Object = 1 To UBound(C_idx検索後表示項目順配列)
             idx検索後item = C_idx検索後表示項目順配列(idxOWItemLoop)
 
-            ims = ims _
-                & DBWork.Flutter_hinagata_出力行(idx検索後item, "", "DV", outText)
+            detailWidgetsText = detailWidgetsText _
+                & DBWork.Flutter_hinagata_出力行(idx検索後item, "", "DV", dbCodeItemAry)
 
         Next
 
         Dim outText_all As Object
 
         outText_all = Flutter_hinagata_Detail作成(UCase(Cells(2, 3)), prgName,
-            dbSrchStrings, ims,
+            dbSrchStrings, detailWidgetsText,
             検索Stringうんぬん)
 
         フォルダ指定File出力("\作成先フォルダ\" & "flutter_app\lib\affairs\" & LCase(Cells(1, 3)), LCase(Cells(1, 3)) & "_detail.dart", outText_all)

@@ -250,8 +250,8 @@ Public Class FlutterForm作成
         Dim wkrowElementplace
         Dim publicDbFLAG
         Dim publicDbFLAGSrch
-        Dim buf111WKFLAG
-        Dim buf111WKFLAGSrch
+        Dim DbElement指定FLAG
+        Dim DbElement指定FLAGSrch
         Dim 処理ひな型(100, 2) As Object          'ひな型変換
         Dim 処理forひな型(100, 2) As Object       'ひな型変換
         Dim 引数設定Wk As String = ""
@@ -271,8 +271,8 @@ Public Class FlutterForm作成
         Do While Cells(wkrowElementplace, 4) <> ""
             ' Both flags are reset for every row. The table-level flags are latched from them
             ' at the bottom of the loop.
-            buf111WKFLAG = False                                                                 'No 049
-            buf111WKFLAGSrch = False
+            DbElement指定FLAG = False                                                                 'No 049
+            DbElement指定FLAGSrch = False
 
             処理ひな型(1, 1) = "■{item_name}■"
             処理ひな型(1, 2) = キャメル変換(Cells(wkrowElementplace, 4), False)
@@ -298,14 +298,14 @@ Public Class FlutterForm作成
                     ' 4, and neither is flagged. Only exactly three periods set the flag.
                     If UBound(Split(Cells(wkrowElementplace, 9), ".", , vbBinaryCompare)) = 3 Then
                         'ピリオドが3件であればコードが入っていると判断  'No 122
-                        buf111WKFLAG = True                                                          'No 049
+                        DbElement指定FLAG = True                                                          'No 049
                     End If
                 End If
 
                 ' The three-period flag is tested before DATE and image/file. A flagged DATE
                 ' or image column therefore gets the Long or String part, chosen only by the
                 ' BIGINT test.
-                If buf111WKFLAG = True Then
+                If DbElement指定FLAG = True Then
                     ' Left is taken before Trim. "bigint(20)" gives "BIGINT" and matches, and
                     ' so does "BIGINTEGER". " BIGINT" with a leading space gives "BIGIN" and
                     ' falls through to String.
@@ -409,12 +409,12 @@ Public Class FlutterForm作成
 
             '検索項目の場合の考慮
             If Cells(wkrowElementplace, 15) <> "" Then
-                ' The search flag is computed on its own, not copied from buf111WKFLAG. It is
+                ' The search flag is computed on its own, not copied from DbElement指定FLAG. It is
                 ' therefore also evaluated for 登録日時 and 更新日時 rows, which skip the input-side
                 ' test.
                 If Cells(wkrowElementplace, 9) <> "" Then
                     If UBound(Split(Cells(wkrowElementplace, 9), ".", , vbBinaryCompare)) = 3 Then
-                        buf111WKFLAGSrch = True
+                        DbElement指定FLAGSrch = True
                     End If
                 End If
 
@@ -422,7 +422,7 @@ Public Class FlutterForm作成
                 ' DATE, then BIGINT, then String. FromTo is honoured only in the DATE, BIGINT
                 ' and String branches. A flagged or checkbox column with FromTo gets
                 ' single-value parts.
-                If buf111WKFLAGSrch = True Then
+                If DbElement指定FLAGSrch = True Then
                     If Trim(Left(UCase(Cells(wkrowElementplace, 7)), 6)) = "BIGINT" Then
                         ' Parts whose names start with 01_ are the same templates the input
                         ' form uses. Editing one of them changes both the form file and the
@@ -561,10 +561,10 @@ Public Class FlutterForm作成
 
             ' Both flags only ever go from False to True. One flagged row anywhere in the
             ' sheet is enough for the public DB parts to be rendered once, after the loop.
-            If buf111WKFLAGSrch = True Then
+            If DbElement指定FLAGSrch = True Then
                 publicDbFLAGSrch = True
             End If
-            If buf111WKFLAG = True Then
+            If DbElement指定FLAG = True Then
                 publicDbFLAG = True
             End If
             ' The loop has no upper bound. It stops only at a blank column 4 cell.

@@ -105,13 +105,13 @@ Public Class FlutterListView作成
         Next
         titlesStr = Mid(titlesStr, 2, Len(titlesStr) - (Len(",") + 1))
 
-        Dim gyoubangouMaxLen As Integer = 0
+        Dim pkeyOrderMax As Integer = 0
         i = 10
         ' Scans the column rows from row 10 until column 4 is blank, to find the highest key
         ' position number.
         Do Until Cells(i, 4) = ""
-            If Cells(i, 5) <> "" AndAlso CInt(Cells(i, 5)) > gyoubangouMaxLen Then
-                gyoubangouMaxLen = CInt(Cells(i, 5))
+            If Cells(i, 5) <> "" AndAlso CInt(Cells(i, 5)) > pkeyOrderMax Then
+                pkeyOrderMax = CInt(Cells(i, 5))
             End If
             i = i + 1
         Loop
@@ -120,7 +120,7 @@ Public Class FlutterListView作成
         ' Key positions from column 5 are used directly as indices, so they must be whole numbers
         ' from 1 up. Slot 0 is unused, and a skipped number leaves an empty slot that the loop
         ' below still visits.
-        ReDim pkeyItemAryWk(gyoubangouMaxLen, 2)
+        ReDim pkeyItemAryWk(pkeyOrderMax, 2)
 
         i = 10
         Do Until Cells(i, 4) = ""
@@ -133,11 +133,11 @@ Public Class FlutterListView作成
         Loop
 
 
-        Dim pkeyItemListStr As String, paramPkeysListStr As String, pkeyMapListStr As String, paramItomGiString As String
+        Dim pkeyItemListStr As String, paramPkeysListStr As String, pkeyMapListStr As String, listPkeyParamsStr As String
         pkeyItemListStr = ""
         paramPkeysListStr = ""
         pkeyMapListStr = ""
-        paramItomGiString = ""
+        listPkeyParamsStr = ""
 
         Dim hinagataAffairsParamItomFlutter(3, 2) As Object
 
@@ -150,9 +150,9 @@ Public Class FlutterListView作成
             hinagataAffairsParamItomFlutter(3, 2) = キャメル変換(Cells(1, 3))
 
             If hinagataAffairsParamItomFlutter(2, 2) = "int" Then
-                paramItomGiString &= hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, "3_07_List_PKEY_Long_PARAM部品.txt", hinagataAffairsParamItomFlutter)
+                listPkeyParamsStr &= hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, "3_07_List_PKEY_Long_PARAM部品.txt", hinagataAffairsParamItomFlutter)
             Else
-                paramItomGiString &= hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, "3_07_List_PKEY_PARAM部品.txt", hinagataAffairsParamItomFlutter)
+                listPkeyParamsStr &= hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, "3_07_List_PKEY_PARAM部品.txt", hinagataAffairsParamItomFlutter)
             End If
 
             ' Overwritten only after the PARAM template is chosen, so the three templates below
@@ -172,7 +172,7 @@ Public Class FlutterListView作成
             paramPkeysListStr = Mid(paramPkeysListStr, 2, Len(paramPkeysListStr) - (Len(",") + 1))
             ' Removes the line break after the last key assignment.
             pkeyMapListStr = Left(pkeyMapListStr, Len(pkeyMapListStr) - Len(vbCrLf))
-            paramItomGiString = Mid(paramItomGiString, 2, Len(paramItomGiString) - (Len(",") + 1))
+            listPkeyParamsStr = Mid(listPkeyParamsStr, 2, Len(listPkeyParamsStr) - (Len(",") + 1))
         End If
 
         listStr = Flutter_hinagata_List作成(UCase(Cells(2, 3)),
@@ -187,7 +187,7 @@ Public Class FlutterListView作成
            tfcArgsForSrchWithPageStr,
            sortableStr,
            titlesStr,
-           paramItomGiString
+           listPkeyParamsStr
         )
 
         フォルダ指定File出力("\作成先フォルダ\flutter_app\lib\affairs\" & LCase(Cells(1, 3)),

@@ -209,11 +209,11 @@ Public Class Service作成
         Dim PKeyAUTO_INCREMENT
         Dim keys
         Dim DbElement達チェック As Scripting.Dictionary
-        Dim registerForInsUpdListFormItmArgsWK2
-        Dim registerForInsUpdListFormItmArgsWK3
+        Dim getPkeysWk
+        Dim pkeysJpnWk
         Dim 項目型
-        Dim pkDirKomokus
-        Dim rirekiItmLinesWk
+        Dim コード値Parts
+        Dim pkDirWk
         Dim A02_11_02_ImageOrFileWriteItemWk
         Dim registerItmArgsWkSub
         Dim registerForInsUpdListFormItmArgsWkSub
@@ -304,24 +304,24 @@ Public Class Service作成
 
                     logForkeyItmArgsWK = logForkeyItmArgsWK & 文字列変換(" ■{item_name}■:{},", buf)
                     getKeyItmArgsWK = getKeyItmArgsWK & 文字列変換(" ■{prg_name}■.get■{Item_name}■(),", buf)
-                    registerForInsUpdListFormItmArgsWK2 = registerForInsUpdListFormItmArgsWK2 & 文字列変換(" ■{prg_name}■Upload.get■{Item_name}■(),", buf)
+                    getPkeysWk = getPkeysWk & 文字列変換(" ■{prg_name}■Upload.get■{Item_name}■(),", buf)
                     ' This builds a Java string expression that labels each key value with its
                     ' column 3 name, for the ■{PkeysJpn}■ placeholder of the key check block.
-                    registerForInsUpdListFormItmArgsWK3 = registerForInsUpdListFormItmArgsWK3 & 文字列変換("""『■{ItmJpnName}■』="" + ■{prg_name}■Upload.get■{Item_name}■() + "","" + ", buf)
+                    pkeysJpnWk = pkeysJpnWk & 文字列変換("""『■{ItmJpnName}■』="" + ■{prg_name}■Upload.get■{Item_name}■() + "","" + ", buf)
                     ' Each key adds a getter on ■{prg_name}■1 followed by + "~" +; the tail after
                     ' the last key is cut after the loop.
-                    rirekiItmLinesWk = rirekiItmLinesWk & 文字列変換("■{prg_name}■1.get■{Item_name}■() + ""~"" + ", buf)
+                    pkDirWk = pkDirWk & 文字列変換("■{prg_name}■1.get■{Item_name}■() + ""~"" + ", buf)
 
                 End If
                 i = i + 1
             Loop
         Next j
 
-        ' rirekiItmLinesWk stays Empty when there are no key columns. Len of Empty is 0, so the
+        ' pkDirWk stays Empty when there are no key columns. Len of Empty is 0, so the
         ' guard skips the trim. Otherwise the trim cuts the nine characters of the final ` + "~" + `
         ' after the last key.
-        If Len(rirekiItmLinesWk) > 1 Then
-            rirekiItmLinesWk = Left(rirekiItmLinesWk, Len(rirekiItmLinesWk) - Len(" + ""~"" + "))
+        If Len(pkDirWk) > 1 Then
+            pkDirWk = Left(pkDirWk, Len(pkDirWk) - Len(" + ""~"" + "))
         End If
 
 
@@ -458,11 +458,11 @@ Public Class Service作成
                         buf2(1, 1) = "■{prg_name}■": buf2(1, 2) = キャメル変換(Cells(1, 3), False)
                         buf2(2, 1) = "■{Item_name}■": buf2(2, 2) = キャメル変換(Cells(i, 4), True)
                         buf2(3, 1) = "■{item_name}■": buf2(3, 2) = キャメル変換(Cells(i, 4), False)
-                        ' This reads rirekiItmLinesWk, which is complete only because the key pass
+                        ' This reads pkDirWk, which is complete only because the key pass
                         ' above finishes before this row loop starts. Moving image or file
                         ' handling into the key loop would hand the template a partial key
                         ' expression.
-                        buf2(4, 1) = "■{pkDir}■": buf2(4, 2) = rirekiItmLinesWk
+                        buf2(4, 1) = "■{pkDir}■": buf2(4, 2) = pkDirWk
                         A02_11_02_ImageOrFileWriteItemWk = 先頭以外に改行付加(A02_11_02_ImageOrFileWriteItemWk) & hinagataグループ名指定のhinagata変換(hinagataServiceImpl, "02_11_02_ImageOrFileWriteItem部品.txt", buf2)
                     Else
                         findByPkForFormItmArgsWK = findByPkForFormItmArgsWK & 文字列変換(" ■{prg_name}■.get■{Item_name}■(),", buf)
@@ -473,13 +473,13 @@ Public Class Service作成
                 ' blocks.
                 If Trim(Cells(i, 5)) = "" Then
                     If Cells(i, 9) <> "" Then
-                        pkDirKomokus = Split(Cells(i, 9), ".")
+                        コード値Parts = Split(Cells(i, 9), ".")
                         ' A column 9 value with exactly four dot-separated parts is a lookup
                         ' relation. Such rows get their set-item blocks from DBエレメント項目処理 instead,
                         ' so they are skipped here. Only non-relation values in column 9 add the
                         ' isCheckEle block; rows with an empty column 9 get the set-item blocks
                         ' alone.
-                        If UBound(pkDirKomokus) <> 3 Then
+                        If UBound(コード値Parts) <> 3 Then
                             A02_07_01_setItemsWK = 先頭以外に改行付加(A02_07_01_setItemsWK) & hinagataグループ名指定のhinagata変換(hinagataServiceImpl, "02_07_01_01_setItem部品.txt", buf)
                             A02_07_02_setItemsWK = 先頭以外に改行付加(A02_07_02_setItemsWK) & hinagataグループ名指定のhinagata変換(hinagataServiceImpl, "02_07_02_01_setItem部品.txt", buf)
                             A02_06_isCheckElesWK = 先頭以外に改行付加(A02_06_isCheckElesWK) & hinagataグループ名指定のhinagata変換(hinagataServiceImpl, "02_06_isCheckEle部品.txt", buf)
@@ -492,25 +492,25 @@ Public Class Service作成
                 A02_08_variablesPutItmsWK = 先頭以外に改行付加(A02_08_variablesPutItmsWK) & hinagataグループ名指定のhinagata変換(hinagataServiceImpl, "02_08_01_variablesPutItm部品.txt", buf)
 
                 If Cells(i, 9) <> "" Then
-                    pkDirKomokus = Split(Cells(i, 9), ".")
+                    コード値Parts = Split(Cells(i, 9), ".")
                     ' Split gives UBound 3 for four parts. The third part selects the level and
                     ' the fourth is looked up in DbElement達マップ. Any other part count gets the
                     ' plain 02_08_03 template instead.
-                    If UBound(pkDirKomokus) = 3 Then
+                    If UBound(コード値Parts) = 3 Then
 
                         keys = "null,"
-                        DbElement達チェック = DbElement達マップ.Item(pkDirKomokus(3))
+                        DbElement達チェック = DbElement達マップ.Item(コード値Parts(3))
 
                         buf2 = New Object(100, 2) {}
                         buf2(1, 1) = "■{prg_name}■": buf2(1, 2) = キャメル変換(Cells(1, 3), False)
                         buf2(2, 1) = "■{Item_name}■": buf2(2, 2) = キャメル変換(Cells(i, 4), True)
                         buf2(3, 1) = "■{item_name}■": buf2(3, 2) = キャメル変換(Cells(i, 4), False)
                         ' Any level text other than "大分類" and "中分類" is handled as "小分類".
-                        If pkDirKomokus(2) = "大分類" Then
+                        If コード値Parts(2) = "大分類" Then
                             buf2(4, 1) = "■{ItmObj}■": buf2(4, 2) = キャメル変換(Cells(i, 4), True)
                             buf2(5, 1) = "■{dbEleName}■": buf2(5, 2) = DbElement達チェック.Item("■{lrgName}■")
                             buf2(6, 1) = "■{DbEleName}■": buf2(6, 2) = DbElement達チェック.Item("■{LrgName}■")
-                        ElseIf pkDirKomokus(2) = "中分類" Then
+                        ElseIf コード値Parts(2) = "中分類" Then
                             buf2(4, 1) = "■{ItmObj}■": buf2(4, 2) = キャメル変換(Cells(i, 4), True)
                             buf2(5, 1) = "■{dbEleName}■": buf2(5, 2) = DbElement達チェック.Item("■{midName}■")
                             buf2(6, 1) = "■{DbEleName}■": buf2(6, 2) = DbElement達チェック.Item("■{MidName}■")
@@ -521,7 +521,7 @@ Public Class Service作成
                         End If
                         A02_08_variablesPutItmsWK = 先頭以外に改行付加(A02_08_variablesPutItmsWK) & hinagataグループ名指定のhinagata変換(hinagataServiceImpl, "02_08_02_variablesPutObjItm部品.txt", buf2)
 
-                        DBエレメント項目処理(pkDirKomokus, A02_01_PackageRepositorysWK, A02_02_privateFinalRepositorysWK,
+                        DBエレメント項目処理(コード値Parts, A02_01_PackageRepositorysWK, A02_02_privateFinalRepositorysWK,
                                 registerItmArgsWkSub,
                                 registerForInsUpdListFormItmArgsWkSub,
                                 A02_05_01_flgsTrueWK,
@@ -617,13 +617,13 @@ Public Class Service作成
             getKeyItmArgsWK = Mid(getKeyItmArgsWK, 2)
         End If
 
-        If Len(registerForInsUpdListFormItmArgsWK2) > 1 Then
-            registerForInsUpdListFormItmArgsWK2 = Left(registerForInsUpdListFormItmArgsWK2, Len(registerForInsUpdListFormItmArgsWK2) - 1)
-            registerForInsUpdListFormItmArgsWK2 = Mid(registerForInsUpdListFormItmArgsWK2, 2)
+        If Len(getPkeysWk) > 1 Then
+            getPkeysWk = Left(getPkeysWk, Len(getPkeysWk) - 1)
+            getPkeysWk = Mid(getPkeysWk, 2)
         End If
-        If Len(registerForInsUpdListFormItmArgsWK3) > 1 Then
+        If Len(pkeysJpnWk) > 1 Then
             ' This cuts the six characters of the trailing `"," + ` from the last key's fragment.
-            registerForInsUpdListFormItmArgsWK3 = Left(registerForInsUpdListFormItmArgsWK3, Len(registerForInsUpdListFormItmArgsWK3) - Len(""","" + "))
+            pkeysJpnWk = Left(pkeysJpnWk, Len(pkeysJpnWk) - Len(""","" + "))
         End If
 
         ' With a generated key no key check block is emitted: its placeholder gets an empty string
@@ -632,8 +632,8 @@ Public Class Service作成
         If PKeyAUTO_INCREMENT = True Then A02_10_CheckPkeyRecWk = "" : Exit Sub
 
         buf2 = New Object(100, 2) {}
-        buf2(1, 1) = "■{getPkeys}■": buf2(1, 2) = registerForInsUpdListFormItmArgsWK2
-        buf2(2, 1) = "■{PkeysJpn}■": buf2(2, 2) = registerForInsUpdListFormItmArgsWK3
+        buf2(1, 1) = "■{getPkeys}■": buf2(1, 2) = getPkeysWk
+        buf2(2, 1) = "■{PkeysJpn}■": buf2(2, 2) = pkeysJpnWk
         A02_10_CheckPkeyRecWk = hinagataグループ名指定のhinagata変換(hinagataServiceImpl, "02_10_CheckPkeyRec部品.txt", buf2)
     End Sub
 
