@@ -194,7 +194,7 @@ Partial Public Class Controller作成
         arrayCopy(31, 2) = keyItms
         arrayCopy(32, 1) = "■{LIST_MAXLINE}■"
         ' The list page size is fixed text, the same for every table.
-        arrayCopy(32, 2) = "10"
+        arrayCopy(32, 2) = LIST_MAXLINE
 
         arrayCopy(33, 1) = "■{02_02_PKeySeqLen}■"
         arrayCopy(33, 2) = PKeySeqLen_02_02

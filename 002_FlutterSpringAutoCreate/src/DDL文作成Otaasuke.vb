@@ -5,11 +5,11 @@ Public Class DDL文作成Otaasuke
         Dim テーブル定義, 項目定義, 主キー, sqls, テーブル名, スキーマ名, 主キー配列
         Dim 置換配列(,) As Object
 
-        C_SYSTEM_TITLE_KANJI = CellsForコンスタント(3, 13)
-        C_TEL_HYOUJI = CellsForコンスタント(4, 13)
-        C_HISSU_HYOUJI = CellsForコンスタント(5, 13)
-        C_COPYRIGHT_STR = CellsForコンスタント(6, 13)
-        C_LIST_1Line_ITEM_SU = CellsForコンスタント(7, 13)
+        C_SYSTEM_TITLE_KANJI = CellsForコンスタント(const_SYSTEM_TITLE_KANJI行, const_SYSTEM_TITLE_KANJI列)
+        C_TEL_HYOUJI = CellsForコンスタント(const_TEL_HYOUJI行, const_TEL_HYOUJI列)
+        C_HISSU_HYOUJI = CellsForコンスタント(const_HISSU_HYOUJI行, const_HISSU_HYOUJI列)
+        C_COPYRIGHT_STR = CellsForコンスタント(const_COPYRIGHT_STR行, const_COPYRIGHT_STR列)
+        C_LIST_1Line_ITEM_SU = CellsForコンスタント(const_LIST_1Line_ITEM_SU行, const_LIST_1Line_ITEM_SU列)
 
         sqls = ""
         スキーマ名 = ""
@@ -91,7 +91,7 @@ Public Class DDL文作成Otaasuke
 
                 If 項目定義 <> "" Then
                     sqls = sqls & テーブル定義 & 項目定義
-                    sqls = sqls & ") ENGINE=" & "InnoDB" & ";" & Chr(13) & Chr(10) & Chr(13) & Chr(10)
+                    sqls = sqls & ") ENGINE=" & C_DB_TABLE_TYPE & ";" & Chr(13) & Chr(10) & Chr(13) & Chr(10)
                 End If
             End If
         Next シートidx

@@ -52,7 +52,7 @@ Module FlutterModule3
     Public Function Flutter_hinagata_List作成(ByRef TITLE, ByRef PRG_NAME, ByRef contentWidgets_SrchItems, ByRef contentWidgets_ListItems, ByRef A1_02_TextFormField用ControllersForListWK, ByRef A3_01_ParamPkeys, ByRef A3_02_PKEY_PARAMS, ByRef A3_03_FormPkeySets, ByRef A3_04_0_TextFormField用ControllerArgsFromSrchFormWK, ByRef A3_05_0_TextFormField用ControllerArgsForSrchFormWK, ByRef A3_06_1_List_昇順降順項目, ByRef A3_06_2_List_昇順降順項目タイトル, ByRef A3_07_List_PKEY_PARAMs)
         Dim MapWK(19, 2) As Object '変換マップ
 
-        MapWK(1, 1) = "■{META_CHARSET}■" : MapWK(1, 2) = "<meta charset=""UTF-8"">"
+        MapWK(1, 1) = "■{META_CHARSET}■" : MapWK(1, 2) = C_META_CHARSET
         MapWK(2, 1) = "■{TITLE}■" : MapWK(2, 2) = TITLE
         MapWK(3, 1) = "■{PRG_NAME}■" : MapWK(3, 2) = PRG_NAME
         MapWK(4, 1) = "■{URL_SUFFIX}■" : MapWK(4, 2) = C_URL_SUFFIX
@@ -102,7 +102,7 @@ Module FlutterModule3
     Public Function Flutter_hinagata_AmendRegister作成(ByRef TITLE, ByRef PRG_NAME, ByRef DETAILS, ByRef A1_01_MultipartFile用importWK, ByRef A1_02_TextFormField用ControllersWK, ByRef A1_03_0_TextFormField用ControllerArgsFromFormWK, ByRef A1_04_0_TextFormField用ControllerArgsForFormWK, ByRef A1_05_HttpPostOrHttpResponseFromStream)
         Dim MapWK(14, 2) As Object '変換マップ
 
-        MapWK(1, 1) = "■{META_CHARSET}■" : MapWK(1, 2) = "<meta charset=""UTF-8"">"
+        MapWK(1, 1) = "■{META_CHARSET}■" : MapWK(1, 2) = C_META_CHARSET
         MapWK(2, 1) = "■{TITLE}■" : MapWK(2, 2) = TITLE
         MapWK(3, 1) = "■{PRG_NAME}■" : MapWK(3, 2) = PRG_NAME
         MapWK(4, 1) = "■{URL_SUFFIX}■" : MapWK(4, 2) = C_URL_SUFFIX
@@ -139,7 +139,7 @@ Module FlutterModule3
     Public Function Flutter_hinagata_Detail作成(ByRef TITLE, PRG_NAME, ByRef HREF_PKEY_PARAMS, ByRef DETAILS, ByRef A2_03_FormPkeySets)
         Dim MapWK(9, 2) As Object '変換マップ
 
-        MapWK(1, 1) = "■{META_CHARSET}■" : MapWK(1, 2) = "<meta charset=""UTF-8"">"
+        MapWK(1, 1) = "■{META_CHARSET}■" : MapWK(1, 2) = C_META_CHARSET
         MapWK(2, 1) = "■{TITLE}■" : MapWK(2, 2) = TITLE
         MapWK(3, 1) = "■{PRG_NAME}■" : MapWK(3, 2) = PRG_NAME
         MapWK(4, 1) = "■{URL_SUFFIX}■" : MapWK(4, 2) = C_URL_SUFFIX

@@ -81,7 +81,7 @@ Public Class FlutterWidgets項目作成
         ' Table rows 3 to 37 are scanned and the first row whose column 1 equals this row's column
         ' 10 wins. With no match コンスタント stays Nothing, none of the kind branches below fire and
         ' the result is "".
-        For コンスタントテーブル_行 = 3 To 37 Step 1
+        For コンスタントテーブル_行 = const項目チェック内容と必要パラメータ開始行 To const項目チェック内容と必要パラメータ終了行 Step 1
             If Cells(j, 10) = CellsForコンスタント(コンスタントテーブル_行, 1) Then
                 コンスタント = CellsForコンスタント(コンスタントテーブル_行, 8)
                 ' Marks the kind as numeric; only the FromTo branch of 通常項目01 reads it, to pick

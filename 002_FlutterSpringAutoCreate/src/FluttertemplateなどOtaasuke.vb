@@ -3,12 +3,12 @@ Public Class FluttertemplateなどOtaasuke
     Public Sub TemplateなどOtaasuke()
 
 
-        C_SYSTEM_TITLE_KANJI = CellsForコンスタント(3, 13)
-        C_TEL_HYOUJI = CellsForコンスタント(4, 13)
-        C_HISSU_HYOUJI = CellsForコンスタント(5, 13)
-        C_COPYRIGHT_STR = CellsForコンスタント(6, 13)
-        C_LIST_1Line_ITEM_SU = CellsForコンスタント(7, 13)
-        C_FLUTTER_OWN_WEB_URL = CellsForコンスタント(9, 13)
+        C_SYSTEM_TITLE_KANJI = CellsForコンスタント(const_SYSTEM_TITLE_KANJI行, const_SYSTEM_TITLE_KANJI列)
+        C_TEL_HYOUJI = CellsForコンスタント(const_TEL_HYOUJI行, const_TEL_HYOUJI列)
+        C_HISSU_HYOUJI = CellsForコンスタント(const_HISSU_HYOUJI行, const_HISSU_HYOUJI列)
+        C_COPYRIGHT_STR = CellsForコンスタント(const_COPYRIGHT_STR行, const_COPYRIGHT_STR列)
+        C_LIST_1Line_ITEM_SU = CellsForコンスタント(const_LIST_1Line_ITEM_SU行, const_LIST_1Line_ITEM_SU列)
+        C_FLUTTER_OWN_WEB_URL = CellsForコンスタント(const_FLUTTER_OWN_WEB_URL行, const_FLUTTER_OWN_WEB_URL列)
 
         C_BASE_DIR = "\作成先フォルダ\flutter-spring-mireno\src\main\java\com\mireno\demo"
 

@@ -383,7 +383,7 @@ Public Class Form作成
                 ' Labels and typeMismatch messages are written for list indices 0 to 9 only,
                 ' ten lines per item, from PFormList[0].I through PFormList[9].I. A list bound
                 ' with more than ten rows has no label for index 10 and up.
-                For i = 0 To CInt("10") - 1
+                For i = 0 To CInt(LIST_MAXLINE) - 1
                     tblJpnName1 = tblJpnName1 & 文字列変換(キャメル変換(Cells(1, 3), False) & "FormList[" & i & "].■{item_name}■=『■{ItmJpnName}■』", ary) & vbCrLf
                     If Trim(Left(UCase(Cells(項目行数, 7)), 6)) = "BIGINT" Then
                         vals1_1WK = vals1_1WK & "typeMismatch." & 文字列変換(キャメル変換(Cells(1, 3), False) & "FormList[" & i & "].■{item_name}■=『■{ItmJpnName}■』は数字で入力してください", ary) & vbCrLf

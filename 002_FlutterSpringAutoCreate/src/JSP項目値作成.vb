@@ -57,7 +57,7 @@ Public Class JSP項目値作成
         ' Looks up the field's check type (column 10) in constant rows 3 to 37, and the first
         ' exact match wins. If nothing matches, データタイプ stays empty: no title is made and no
         ' input markup is added, only the label replacement.
-        For i = 3 To 37
+        For i = const項目チェック内容と必要パラメータ開始行 To const項目チェック内容と必要パラメータ終了行
             If Cells(j, 10) = CellsForコンスタント(i, 1) Then
                 データタイプ = CellsForコンスタント(i, 8)
                 ' Either "○" in column 3 or column 4 marks the type as numeric, which later picks

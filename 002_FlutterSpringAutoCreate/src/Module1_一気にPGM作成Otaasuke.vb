@@ -100,10 +100,10 @@ Module Module1_一気にPGM作成Otaasuke
         Dim i, j
 
         ' Read again for every table through CellsForコンスタント, column 13, rows 4 to 7.
-        C_TEL_HYOUJI = CellsForコンスタント(4, 13)
-        C_HISSU_HYOUJI = CellsForコンスタント(5, 13)
-        C_COPYRIGHT_STR = CellsForコンスタント(6, 13)
-        C_LIST_1Line_ITEM_SU = CellsForコンスタント(7, 13)
+        C_TEL_HYOUJI = CellsForコンスタント(const_TEL_HYOUJI行, const_TEL_HYOUJI列)
+        C_HISSU_HYOUJI = CellsForコンスタント(const_HISSU_HYOUJI行, const_HISSU_HYOUJI列)
+        C_COPYRIGHT_STR = CellsForコンスタント(const_COPYRIGHT_STR行, const_COPYRIGHT_STR列)
+        C_LIST_1Line_ITEM_SU = CellsForコンスタント(const_LIST_1Line_ITEM_SU行, const_LIST_1Line_ITEM_SU列)
 
         '●Controller作成
         Dim Controller作成C As New Controller作成
@@ -324,7 +324,7 @@ Module Module1_一気にPGM作成Otaasuke
             データタイプ = ""
             ' First match in constants rows 3 to 37 wins; with no match the row is skipped unless
             ' column 10 is タイムスタンプ.
-            For k = タイプ_TD開始 To 37
+            For k = タイプ_TD開始 To const項目チェック内容と必要パラメータ終了行
                 If Cells(j, 10) = CellsForコンスタント(k, 1) Then
                     データタイプ = CellsForコンスタント(k, 8)
                     Exit For

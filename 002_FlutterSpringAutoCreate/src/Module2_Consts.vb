@@ -4,7 +4,6 @@ Imports System.Net.Http
 Imports System.Windows.Forms.LinkLabel
 Imports Microsoft.VisualBasic.ApplicationServices
 Imports Scripting
-Imports FlutterSpringAutoCreate.LibCSV
 
 ''' <summary>
 ''' Shared settings and state for the whole generator. Fields declared without a type are Object, so

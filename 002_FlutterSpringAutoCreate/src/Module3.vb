@@ -57,7 +57,7 @@ Partial Module Module3
 
 
         ' The charset tag is fixed to UTF-8 for every page, independent of the arguments.
-        hinagata(1, 2) = "<meta charset=""UTF-8"">"
+        hinagata(1, 2) = C_META_CHARSET
         hinagata(2, 2) = TITLE '①
         hinagata(3, 2) = PRG_NAME '②
         ' URL_SUFFIX always comes from the module value C_URL_SUFFIX and not from a parameter, so
@@ -102,7 +102,7 @@ Partial Module Module3
         hinagata(2, 1) = "■{JS_PKEY_PARAMS_HIDDEN}■"
         hinagata(3, 1) = "■{JS_PKEY_PARAMS}■"
         hinagata(4, 1) = "■{JS_PKEY_PARAMS_SET_VALUE}■"
-        hinagata(1, 2) = "<meta charset=""UTF-8"">"
+        hinagata(1, 2) = C_META_CHARSET
         hinagata(2, 2) = JS_PKEY_PARAMS_HIDDEN
         hinagata(3, 2) = JS_PKEY_PARAMS
         hinagata(4, 2) = JS_PKEY_PARAMS_SET_VALUE
@@ -121,7 +121,7 @@ Partial Module Module3
         hinagata(4, 1) = "■{URL_SUFFIX}■"
         hinagata(5, 1) = "■{C_HISSU_HYOUJI_ANNAI}■"
         hinagata(6, 1) = "■{DETAILS}■"
-        hinagata(1, 2) = "<meta charset=""UTF-8"">"
+        hinagata(1, 2) = C_META_CHARSET
         hinagata(2, 2) = TITLE
         hinagata(3, 2) = PRG_NAME
         hinagata(4, 2) = C_URL_SUFFIX
@@ -140,7 +140,7 @@ Partial Module Module3
         hinagata(5, 1) = "■{multipart}■"
 
 
-        hinagata(1, 2) = "<meta charset=""UTF-8"">"
+        hinagata(1, 2) = C_META_CHARSET
         hinagata(2, 2) = TITLE
         hinagata(3, 2) = PRG_NAME
         hinagata(4, 2) = C_URL_SUFFIX
@@ -164,7 +164,7 @@ Partial Module Module3
         hinagata(5, 1) = "■{multipart}■"
 
 
-        hinagata(1, 2) = "<meta charset=""UTF-8"">"
+        hinagata(1, 2) = C_META_CHARSET
         hinagata(2, 2) = TITLE
         hinagata(3, 2) = PRG_NAME
         hinagata(4, 2) = C_URL_SUFFIX
@@ -190,7 +190,7 @@ Partial Module Module3
         hinagata(4, 1) = "■{URL_SUFFIX}■"
         hinagata(5, 1) = "■{TITLE_LABEL}■"
 
-        hinagata(1, 2) = "<meta charset=""UTF-8"">"
+        hinagata(1, 2) = C_META_CHARSET
         hinagata(2, 2) = TITLE
         hinagata(3, 2) = PRG_NAME
         hinagata(4, 2) = C_URL_SUFFIX
@@ -212,7 +212,7 @@ Partial Module Module3
         hinagata(5, 1) = "■{HREF_PKEY_PARAMS}■"
         hinagata(6, 1) = "■{DETAILS}■"
 
-        hinagata(1, 2) = "<meta charset=""UTF-8"">"
+        hinagata(1, 2) = C_META_CHARSET
         hinagata(2, 2) = TITLE
         hinagata(3, 2) = PRG_NAME
         hinagata(4, 2) = C_URL_SUFFIX
@@ -239,7 +239,7 @@ Partial Module Module3
         hinagata(9, 1) = "■{ROWSPAN}■"
         hinagata(10, 1) = "■{multipart}■"
 
-        hinagata(1, 2) = "<meta charset=""UTF-8"">"
+        hinagata(1, 2) = C_META_CHARSET
         hinagata(2, 2) = TITLE '①
         hinagata(3, 2) = PRG_NAME '②
         hinagata(4, 2) = C_URL_SUFFIX '③＝④

@@ -7,7 +7,6 @@ Imports NPOI.SS.Util
 Imports NPOI.XSSF.UserModel
 Imports Microsoft.VisualBasic.FileIO
 Imports VB = Microsoft.VisualBasic '起别名方便调用
-Imports GlobalExtensions
 
 Partial Module Module3
 

@@ -15,11 +15,11 @@ Public Class TemplateなどOtaasuke
     ''' </summary>
     Sub TemplateなどOtaasuke()
         '################################################
-        C_SYSTEM_TITLE_KANJI = CellsForコンスタント(3, 13)
-        C_TEL_HYOUJI = CellsForコンスタント(4, 13)
-        C_HISSU_HYOUJI = CellsForコンスタント(5, 13)
-        C_COPYRIGHT_STR = CellsForコンスタント(6, 13)
-        C_LIST_1Line_ITEM_SU = CellsForコンスタント(7, 13)
+        C_SYSTEM_TITLE_KANJI = CellsForコンスタント(const_SYSTEM_TITLE_KANJI行, const_SYSTEM_TITLE_KANJI列)
+        C_TEL_HYOUJI = CellsForコンスタント(const_TEL_HYOUJI行, const_TEL_HYOUJI列)
+        C_HISSU_HYOUJI = CellsForコンスタント(const_HISSU_HYOUJI行, const_HISSU_HYOUJI列)
+        C_COPYRIGHT_STR = CellsForコンスタント(const_COPYRIGHT_STR行, const_COPYRIGHT_STR列)
+        C_LIST_1Line_ITEM_SU = CellsForコンスタント(const_LIST_1Line_ITEM_SU行, const_LIST_1Line_ITEM_SU列)
 
 
         C_BASE_DIR = "\作成先フォルダ\flutter-spring-mireno\" &
@@ -31,7 +31,7 @@ Public Class TemplateなどOtaasuke
         ' One table serves the login, header, template and footer templates, so every placeholder
         ' set here is offered to all four.
         hinagata変換_login_html(1, 1) = "■{META_CHARSET}■"
-        hinagata変換_login_html(1, 2) = "<meta charset=""UTF-8"">"
+        hinagata変換_login_html(1, 2) = C_META_CHARSET
         hinagata変換_login_html(2, 1) = "■{COPYRIGHT_STR}■"
         hinagata変換_login_html(2, 2) = C_COPYRIGHT_STR
         hinagata変換_login_html(3, 1) = "■{SYSTEM_TITLE_KANJI}■"
@@ -91,7 +91,7 @@ Public Class TemplateなどOtaasuke
         Dim wk_menu_iup_html As Object
 
         hinagata変換_menu_html(1, 1) = "■{META_CHARSET}■"
-        hinagata変換_menu_html(1, 2) = "<meta charset=""UTF-8"">"
+        hinagata変換_menu_html(1, 2) = C_META_CHARSET
         wk_menu_html = ""
         wk_menu_iup_html = ""
         ' Every sheet except the four named here yields one menu entry and one upload entry, in
@@ -160,7 +160,7 @@ Public Class TemplateなどOtaasuke
 
         Dim hinagata変換_menu_all_html(100, 2) As Object
         hinagata変換_menu_all_html(1, 1) = "■{META_CHARSET}■"
-        hinagata変換_menu_all_html(1, 2) = "<meta charset=""UTF-8"">"
+        hinagata変換_menu_all_html(1, 2) = C_META_CHARSET
         hinagata変換_menu_all_html(2, 1) = "■{MENU_DETAILS}■"
         ' MENU_DETAILS is built in this order: all menu entries, the upload title fragment, all
         ' upload entries, then the upload header fragment. The two fragments rendered inline see
