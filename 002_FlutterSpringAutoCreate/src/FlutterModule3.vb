@@ -6,11 +6,6 @@ Module FlutterModule3
     '詳細_入力チェック内容の列順定数
     Const 項目チェック内容col = 11
 
-    ''' <summary>
-    ''' startIndex and 項目チェック内容col serve as row numbers 10 and 11 in every MapWK built in this
-    ''' module. Changing either value moves those placeholders into other rows, where they can
-    ''' overwrite or leave gaps next to the rows that use literal numbers.
-    ''' </summary>
     Const startIndex = 10
 
     '''' <summary>
@@ -63,21 +58,13 @@ Module FlutterModule3
         MapWK(7, 1) = "■{1_02_TextFormField用ControllersForList}■" : MapWK(7, 2) = A1_02_TextFormField用ControllersForListWK
         MapWK(8, 1) = "■{3_01_ParamPkeys}■" : MapWK(8, 2) = A3_01_ParamPkeys
         MapWK(9, 1) = "■{3_02_PKEY_PARAMS}■" : MapWK(9, 2) = A3_02_PKEY_PARAMS
-        ' The key of row 10 is indexed through startIndex, but its value is written to the literal
-        ' row 10. The two only land in the same row while startIndex stays 10, so changing the
-        ' constant would split this placeholder from its value.
-        MapWK(startIndex, 1) = "■{3_03_FormPkeySets}■" : MapWK(10, 2) = A3_03_FormPkeySets
+        MapWK(10, 1) = "■{3_03_FormPkeySets}■" : MapWK(10, 2) = A3_03_FormPkeySets
 
-        ' As with row 10, the key goes through 項目チェック内容col and the value goes to the literal row
-        ' 11. The constant must stay 11 for the pair to line up.
-        MapWK(項目チェック内容col, 1) = "■{3_04_0_TextFormField用ControllerArgsFromSrchForm}■" : MapWK(11, 2) = A3_04_0_TextFormField用ControllerArgsFromSrchFormWK
+        MapWK(11, 1) = "■{3_04_0_TextFormField用ControllerArgsFromSrchForm}■" : MapWK(11, 2) = A3_04_0_TextFormField用ControllerArgsFromSrchFormWK
         MapWK(12, 1) = "■{3_05_0_TextFormField用ControllerArgsForSrchForm}■" : MapWK(12, 2) = A3_05_0_TextFormField用ControllerArgsForSrchFormWK
 
         MapWK(13, 1) = "■{3_05_0_TextFormField用ControllerArgsForSrchForm_Add8Sp}■" : MapWK(13, 2) = 左側空白を増やす(A3_05_0_TextFormField用ControllerArgsForSrchFormWK, 8)
-        ' The indent width here is startIndex, so the _Add10Sp text gets 10 extra leading spaces
-        ' only while startIndex is 10. Changing startIndex also changes this indentation, together
-        ' with every map row that uses the constant as an index.
-        MapWK(14, 1) = "■{3_05_0_TextFormField用ControllerArgsForSrchForm_Add10Sp}■" : MapWK(14, 2) = 左側空白を増やす(A3_05_0_TextFormField用ControllerArgsForSrchFormWK, startIndex)
+        MapWK(14, 1) = "■{3_05_0_TextFormField用ControllerArgsForSrchForm_Add10Sp}■" : MapWK(14, 2) = 左側空白を増やす(A3_05_0_TextFormField用ControllerArgsForSrchFormWK, 10)
 
         MapWK(15, 1) = "■{3_06_1_List_昇順降順項目}■" : MapWK(15, 2) = A3_06_1_List_昇順降順項目
         MapWK(16, 1) = "■{3_06_2_List_昇順降順項目タイトル}■" : MapWK(16, 2) = A3_06_2_List_昇順降順項目タイトル
@@ -117,9 +104,9 @@ Module FlutterModule3
         MapWK(7, 1) = "■{PRG_NAME_BIG}■" : MapWK(7, 2) = キャメル変換Forキャメル(PRG_NAME, True)
         MapWK(8, 1) = "■{1_01_MultipartFile用import}■" : MapWK(8, 2) = A1_01_MultipartFile用importWK
         MapWK(9, 1) = "■{1_02_TextFormField用Controllers}■" : MapWK(9, 2) = A1_02_TextFormField用ControllersWK
-        MapWK(startIndex, 1) = "■{1_03_TextFormField用ControllerArgsFromForm}■" : MapWK(startIndex, 2) = A1_03_0_TextFormField用ControllerArgsFromFormWK
+        MapWK(10, 1) = "■{1_03_TextFormField用ControllerArgsFromForm}■" : MapWK(10, 2) = A1_03_0_TextFormField用ControllerArgsFromFormWK
 
-        MapWK(項目チェック内容col, 1) = "■{1_04_TextFormField用ControllerArgsForForm_Add8Sp}■" : MapWK(項目チェック内容col, 2) = 左側空白を増やす(A1_04_0_TextFormField用ControllerArgsForFormWK, 8)
+        MapWK(11, 1) = "■{1_04_TextFormField用ControllerArgsForForm_Add8Sp}■" : MapWK(11, 2) = 左側空白を増やす(A1_04_0_TextFormField用ControllerArgsForFormWK, 8)
         MapWK(12, 1) = "■{1_04_TextFormField用ControllerArgsForForm}■" : MapWK(12, 2) = A1_04_0_TextFormField用ControllerArgsForFormWK
 
         MapWK(13, 1) = "■{1_05_HttpPostOrHttpResponseFromStream}■" : MapWK(13, 2) = A1_05_HttpPostOrHttpResponseFromStream
@@ -184,8 +171,8 @@ Module FlutterModule3
 
         MapWK(9, 1) = "■{CLASS_NAME}■" : MapWK(9, 2) = C_CLASS_NAME
 
-        MapWK(startIndex, 1) = "■{ITEM_NAME_BIG}■" : MapWK(startIndex, 2) = キャメル変換Forキャメル(ITEM_NAME, True)
-        MapWK(項目チェック内容col, 1) = "■{PRG_NAME}■" : MapWK(項目チェック内容col, 2) = PRG_NAME
+        MapWK(10, 1) = "■{ITEM_NAME_BIG}■" : MapWK(10, 2) = キャメル変換Forキャメル(ITEM_NAME, True)
+        MapWK(11, 1) = "■{PRG_NAME}■" : MapWK(11, 2) = PRG_NAME
 
         ' The numeric from/to pair uses the same template file as the plain from/to pair further
         ' down.
@@ -232,8 +219,8 @@ Module FlutterModule3
 
         MapWK(9, 1) = "■{CLASS_NAME}■" : MapWK(9, 2) = C_CLASS_NAME
 
-        MapWK(startIndex, 1) = "■{ITEM_NAME_BIG}■" : MapWK(startIndex, 2) = キャメル変換Forキャメル(ITEM_NAME, True)
-        MapWK(項目チェック内容col, 1) = "■{PRG_NAME}■" : MapWK(項目チェック内容col, 2) = PRG_NAME
+        MapWK(10, 1) = "■{ITEM_NAME_BIG}■" : MapWK(10, 2) = キャメル変換Forキャメル(ITEM_NAME, True)
+        MapWK(11, 1) = "■{PRG_NAME}■" : MapWK(11, 2) = PRG_NAME
 
         If KBN = "LS" Then
             'Flutter数字ＦｒｏｍＴｏ用 変換
@@ -281,9 +268,9 @@ Module FlutterModule3
         MapWK(8, 1) = "■{ITEM_LIKE}■" : MapWK(8, 2) = ITEM_LIKE
 
         MapWK(9, 1) = "■{TD_PERCENT}■" : MapWK(9, 2) = TD_PERCENT
-        MapWK(startIndex, 1) = "■{COLSPAN}■" : MapWK(startIndex, 2) = COLSPAN
+        MapWK(10, 1) = "■{COLSPAN}■" : MapWK(10, 2) = COLSPAN
 
-        MapWK(項目チェック内容col, 1) = "■{CLASS_NAME}■" : MapWK(項目チェック内容col, 2) = C_CLASS_NAME
+        MapWK(11, 1) = "■{CLASS_NAME}■" : MapWK(11, 2) = C_CLASS_NAME
         MapWK(12, 1) = "■{PRG_NAME}■" : MapWK(12, 2) = PRG_NAME
 
         If KBN = "AV" Then
@@ -381,9 +368,9 @@ Module FlutterModule3
 
         MapWK(9, 1) = "■{TD_PERCENT}■" : MapWK(9, 2) = TD_PERCENT
 
-        MapWK(startIndex, 1) = "■{COLSPAN}■" : MapWK(startIndex, 2) = COLSPAN
+        MapWK(10, 1) = "■{COLSPAN}■" : MapWK(10, 2) = COLSPAN
 
-        MapWK(項目チェック内容col, 1) = "■{CLASS_NAME}■" : MapWK(項目チェック内容col, 2) = C_CLASS_NAME
+        MapWK(11, 1) = "■{CLASS_NAME}■" : MapWK(11, 2) = C_CLASS_NAME
         MapWK(12, 1) = "■{PRG_NAME}■" : MapWK(12, 2) = PRG_NAME
 
         ' The amend date field registers its response mapping as "Datetime" but registers no text
@@ -464,9 +451,9 @@ Module FlutterModule3
 
         MapWK(9, 1) = "■{ROW_ITEM_SU}■" : MapWK(9, 2) = ROW_ITEM_SU
 
-        MapWK(startIndex, 1) = "■{MENU_DIR}■" : MapWK(startIndex, 2) = C_MENU_DIR
+        MapWK(10, 1) = "■{MENU_DIR}■" : MapWK(10, 2) = C_MENU_DIR
 
-        MapWK(項目チェック内容col, 1) = "■{DEFULT_VAL}■" : MapWK(項目チェック内容col, 2) = C_必須ディフォルト
+        MapWK(11, 1) = "■{DEFULT_VAL}■" : MapWK(11, 2) = C_必須ディフォルト
         MapWK(12, 1) = "■{ITEM_NAME_BIG}■" : MapWK(12, 2) = キャメル変換Forキャメル(ITEM_NAME, True)
         MapWK(13, 1) = "■{PRG_NAME}■" : MapWK(13, 2) = PRG_NAME
 
@@ -528,8 +515,8 @@ Module FlutterModule3
         MapWK(8, 1) = "■{ALL_SELECT}■" : MapWK(8, 2) = "全て"
         MapWK(9, 1) = "■{DEFULT_VAL}■" : MapWK(9, 2) = C_必須ディフォルト
 
-        MapWK(startIndex, 1) = "■{LRG_ITEM_NAME}■"
-        MapWK(項目チェック内容col, 1) = "■{MID_ITEM_NAME}■"
+        MapWK(10, 1) = "■{LRG_ITEM_NAME}■"
+        MapWK(11, 1) = "■{MID_ITEM_NAME}■"
         MapWK(12, 1) = "■{SML_ITEM_NAME}■"
         MapWK(13, 1) = "■{LRG_ITEM_NAME_KANJI}■"
         MapWK(14, 1) = "■{MID_ITEM_NAME_KANJI}■"
@@ -543,8 +530,8 @@ Module FlutterModule3
         ' and condition placeholders are replaced with nothing instead of being left in the
         ' output.
         If DBコード項目情報 < 1 Then
-            MapWK(startIndex, 2) = ""
-            MapWK(項目チェック内容col, 2) = ""
+            MapWK(10, 2) = ""
+            MapWK(11, 2) = ""
             MapWK(12, 2) = ""
             MapWK(13, 2) = ""
             MapWK(14, 2) = ""
@@ -556,9 +543,9 @@ Module FlutterModule3
             ' Row layout of DBコード項目Array used here: second index 2 holds item names, 3 holds kanji
             ' names, 4 holds conditions and 5 holds the input kind. The third index 1, 2 and 3
             ' selects the large, middle and small level.
-            MapWK(startIndex, 2) = DBコード項目Array(DBコード項目情報, 2, 1)
+            MapWK(10, 2) = DBコード項目Array(DBコード項目情報, 2, 1)
 
-            MapWK(項目チェック内容col, 2) = DBコード項目Array(DBコード項目情報, 2, 2)
+            MapWK(11, 2) = DBコード項目Array(DBコード項目情報, 2, 2)
             MapWK(12, 2) = DBコード項目Array(DBコード項目情報, 2, 3)
 
             MapWK(13, 2) = DBコード項目Array(DBコード項目情報, 3, 1)
@@ -969,9 +956,9 @@ Module FlutterModule3
         MapWK(8, 1) = "■{ALL_SELECT}■" : MapWK(8, 2) = "全て"
 
         MapWK(9, 1) = "■{DEFULT_VAL}■" : MapWK(9, 2) = C_必須ディフォルト
-        MapWK(startIndex, 1) = "■{ITEM_NAME_BIG}■" : MapWK(startIndex, 2) = キャメル変換Forキャメル(ITEM_NAME, True)
+        MapWK(10, 1) = "■{ITEM_NAME_BIG}■" : MapWK(10, 2) = キャメル変換Forキャメル(ITEM_NAME, True)
 
-        MapWK(項目チェック内容col, 1) = "■{PRG_NAME}■" : MapWK(項目チェック内容col, 2) = PRG_NAME
+        MapWK(11, 1) = "■{PRG_NAME}■" : MapWK(11, 2) = PRG_NAME
 
         MapWK(12, 1) = "■{StringOrLong}■" : MapWK(12, 2) = StringOrLong
 
@@ -1035,7 +1022,7 @@ Module FlutterModule3
         MapWK(8, 1) = "■{ITEM_NAME_BIG}■" : MapWK(8, 2) = キャメル変換Forキャメル(ITEM_NAME, True)
         MapWK(9, 1) = "■{PRG_NAME}■" : MapWK(9, 2) = PRG_NAME
 
-        MapWK(startIndex, 1) = "■{ALL_SELECT}■" : MapWK(startIndex, 2) = "全て"
+        MapWK(10, 1) = "■{ALL_SELECT}■" : MapWK(10, 2) = "全て"
 
         If KBN = "LS" Then
             '変換
@@ -1072,9 +1059,9 @@ Module FlutterModule3
         MapWK(8, 1) = "■{ITEM_LIKE}■" : MapWK(8, 2) = ITEM_LIKE
 
         MapWK(9, 1) = "■{TD_PERCENT}■" : MapWK(9, 2) = TD_PERCENT
-        MapWK(startIndex, 1) = "■{COLSPAN}■" : MapWK(startIndex, 2) = COLSPAN
+        MapWK(10, 1) = "■{COLSPAN}■" : MapWK(10, 2) = COLSPAN
 
-        MapWK(項目チェック内容col, 1) = "■{CLASS_NAME}■" : MapWK(項目チェック内容col, 2) = C_CLASS_NAME
+        MapWK(11, 1) = "■{CLASS_NAME}■" : MapWK(11, 2) = C_CLASS_NAME
         MapWK(12, 1) = "■{PRG_NAME}■" : MapWK(12, 2) = PRG_NAME
 
 
@@ -1198,9 +1185,9 @@ Module FlutterModule3
                           "            })(),"
         End If
 
-        MapWK(startIndex, 1) = "■{ITEM_NAME_BIG}■" : MapWK(startIndex, 2) = ITEM_NAME_BIG
+        MapWK(10, 1) = "■{ITEM_NAME_BIG}■" : MapWK(10, 2) = ITEM_NAME_BIG
 
-        MapWK(項目チェック内容col, 1) = "■{PKEY_ITEM_NAME_VALUES_LISTVIEW}■" : MapWK(項目チェック内容col, 2) = pkeyItemsForListView
+        MapWK(11, 1) = "■{PKEY_ITEM_NAME_VALUES_LISTVIEW}■" : MapWK(11, 2) = pkeyItemsForListView
         MapWK(12, 1) = "■{PKEY_ITEM_NAME_VALUES_DETAILVIEW}■" : MapWK(12, 2) = pkeyItemsForDetailView
 
         ' The required marker text is placed only for required items. Otherwise the placeholder
@@ -1312,9 +1299,9 @@ Module FlutterModule3
 
         ' ITEM_NAME_BIG is taken from the caller as given. It is not converted here, unlike the
         ' item functions that call キャメル変換Forキャメル.
-        MapWK(startIndex, 1) = "■{ITEM_NAME_BIG}■" : MapWK(startIndex, 2) = ITEM_NAME_BIG
+        MapWK(10, 1) = "■{ITEM_NAME_BIG}■" : MapWK(10, 2) = ITEM_NAME_BIG
 
-        MapWK(項目チェック内容col, 1) = "■{hasErrors_Hissu_or}■"
+        MapWK(11, 1) = "■{hasErrors_Hissu_or}■"
         MapWK(12, 1) = "■{hasErrors_Hissu}■"
 
         ' The error-check placeholders are filled only for required files. For example,
@@ -1322,12 +1309,12 @@ Module FlutterModule3
         ' both rows.
         If 必須 = True Then
 
-            MapWK(項目チェック内容col, 2) = "#fields.hasErrors('check" & ITEM_NAME_BIG & "Hissu') or "
+            MapWK(11, 2) = "#fields.hasErrors('check" & ITEM_NAME_BIG & "Hissu') or "
             MapWK(12, 2) = "                      <div th:if=""${#fields.hasErrors('check" & ITEM_NAME_BIG & "Hissu')}"" th:errors=""*{check" & ITEM_NAME_BIG & "Hissu}"" th:errorclass=""font-s-red-form""></div>"
 
         Else
 
-            MapWK(項目チェック内容col, 2) = ""
+            MapWK(11, 2) = ""
             MapWK(12, 2) = ""
 
         End If

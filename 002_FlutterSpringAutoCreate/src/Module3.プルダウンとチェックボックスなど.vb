@@ -26,10 +26,9 @@ Partial Module Module3
     End Function
     Public Function hinagata_プルダウン(ByRef KBN, ByRef ITEM_NAME_KANJI, ByRef ITEM_HISSU, ByRef CODE_ID, ByRef ITEM_NAME, ByRef TD_PERCENT, ByRef COLSPAN, ByRef PRG_NAME)
 
-        Const startIndex1 = startIndex + 1
         ' Row 12, just after the PRG_NAME row at 11. LAV_PKEY also uses row 13, which is the
         ' table's upper bound.
-        Const C_ロウスパンDesignCol = startIndex1 + 1
+        Const C_ロウスパンDesignCol = 12
 
         ' Column 1 holds the placeholder and column 2 its replacement. Rows 1 to 11 are always
         ' filled. Rows 12 and 13 are filled only for the list views, so the bound must grow if
@@ -45,7 +44,7 @@ Partial Module Module3
         項目名(8, 1) = "■{ALL_SELECT}■"
         項目名(9, 1) = "■{DEFULT_VAL}■"
 
-        項目名(startIndex, 1) = "■{ITEM_NAME_BIG}■"
+        項目名(10, 1) = "■{ITEM_NAME_BIG}■"
         項目名(1, 2) = ITEM_NAME_KANJI
         項目名(2, 2) = ITEM_HISSU
         項目名(3, 2) = CODE_ID
@@ -55,10 +54,10 @@ Partial Module Module3
         項目名(7, 2) = COLSPAN
         項目名(8, 2) = "全て"
         項目名(9, 2) = C_必須ディフォルト
-        項目名(startIndex, 2) = キャメル変換Forキャメル(ITEM_NAME, True)
+        項目名(10, 2) = キャメル変換Forキャメル(ITEM_NAME, True)
 
-        項目名(項目チェック内容col, 1) = "■{PRG_NAME}■"
-        項目名(項目チェック内容col, 2) = PRG_NAME
+        項目名(11, 1) = "■{PRG_NAME}■"
+        項目名(11, 2) = PRG_NAME
 
         ' Any KBN not listed here yields an empty string.
         If KBN = "AV" Then
@@ -88,8 +87,8 @@ Partial Module Module3
     End Function
     Public Function hinagata_チェックボックス(ByRef KBN, ByRef ITEM_NAME_KANJI, ByRef ITEM_HISSU, ByRef CODE_ID, ByRef ITEM_NAME, ByRef ROW_ITEM_SU, ByRef TD_PERCENT, ByRef COLSPAN, ByRef PRG_NAME)
 
-        ' The bound is startIndex - 1 = 9, exactly the nine rows filled below.
-        Dim 項目名(startIndex - 1, 2)
+        ' The bound is 9, exactly the nine rows filled below.
+        Dim 項目名(9, 2)
         項目名(1, 1) = "■{ITEM_NAME_KANJI}■"
         項目名(2, 1) = "■{ITEM_HISSU}■"
         項目名(3, 1) = "■{CODE_ID}■"
@@ -124,10 +123,9 @@ Partial Module Module3
     Public Function hinagata_DBプルダウンFromTo(ByRef KBN, ByRef ITEM_NAME_KANJI, ByRef ITEM_HISSU, ByRef CODE_ID, ByRef ITEM_NAME, ByRef TD_PERCENT, ByRef COLSPAN, ByRef 内容Array, ByRef DBコード項目Array, ByRef PRG_NAME)
 
 
-        ' 10 + 9 = 19, so the table bound is 18, the highest row used (ITEM_NAME_BIG).
-        Const startIndex1 = startIndex + 9
+        ' The table bound is 18, the highest row used (ITEM_NAME_BIG).
 
-        Dim 項目名(startIndex1 - 1, 2)
+        Dim 項目名(18, 2)
 
         ' Returns 0 when the item is not in the code table; the branch below then blanks rows 8 to
         ' 16.
@@ -151,8 +149,8 @@ Partial Module Module3
 
         項目名(8, 1) = "■{LRG_ITEM_NAME}■"
         項目名(9, 1) = "■{MID_ITEM_NAME}■"
-        項目名(startIndex, 1) = "■{SML_ITEM_NAME}■"
-        項目名(項目チェック内容col, 1) = "■{LRG_ITEM_NAME_KANJI}■"
+        項目名(10, 1) = "■{SML_ITEM_NAME}■"
+        項目名(11, 1) = "■{LRG_ITEM_NAME_KANJI}■"
         項目名(12, 1) = "■{MID_ITEM_NAME_KANJI}■"
         項目名(13, 1) = "■{SML_ITEM_NAME_KANJI}■"
         項目名(14, 1) = "■{LRG_CONDITION}■"
@@ -163,8 +161,8 @@ Partial Module Module3
         If idx < 1 Then
             項目名(8, 2) = ""
             項目名(9, 2) = ""
-            項目名(startIndex, 2) = ""
-            項目名(項目チェック内容col, 2) = ""
+            項目名(10, 2) = ""
+            項目名(11, 2) = ""
 
             項目名(12, 2) = ""
             項目名(13, 2) = ""
@@ -175,8 +173,8 @@ Partial Module Module3
         Else
             項目名(8, 2) = DBコード項目Array(idx, 2, 1)
             項目名(9, 2) = DBコード項目Array(idx, 2, 2)
-            項目名(startIndex, 2) = DBコード項目Array(idx, 2, 3)
-            項目名(項目チェック内容col, 2) = DBコード項目Array(idx, 3, 1)
+            項目名(10, 2) = DBコード項目Array(idx, 2, 3)
+            項目名(11, 2) = DBコード項目Array(idx, 3, 1)
             項目名(12, 2) = DBコード項目Array(idx, 3, 2)
             項目名(13, 2) = DBコード項目Array(idx, 3, 3)
             項目名(14, 2) = DBコード項目Array(idx, 4, 1)
@@ -258,8 +256,8 @@ Partial Module Module3
         項目名(7, 1) = "■{ITEM_KETA}■"
         項目名(8, 1) = "■{ITEM_LIKE}■"
         項目名(9, 1) = "■{TD_PERCENT}■"
-        項目名(startIndex, 1) = "■{COLSPAN}■"
-        項目名(項目チェック内容col, 1) = "■{CLASS_NAME}■"
+        項目名(10, 1) = "■{COLSPAN}■"
+        項目名(11, 1) = "■{CLASS_NAME}■"
 
 
         項目名(1, 2) = ITEM_NAME_KANJI
@@ -271,8 +269,8 @@ Partial Module Module3
         項目名(7, 2) = ITEM_KETA
         項目名(8, 2) = ITEM_LIKE
         項目名(9, 2) = TD_PERCENT
-        項目名(startIndex, 2) = COLSPAN
-        項目名(項目チェック内容col, 2) = C_CLASS_NAME
+        項目名(10, 2) = COLSPAN
+        項目名(11, 2) = C_CLASS_NAME
 
 
         項目名(12, 1) = "■{PRG_NAME}■"

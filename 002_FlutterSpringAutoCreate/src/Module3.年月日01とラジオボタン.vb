@@ -56,8 +56,8 @@ Partial Module Module3
         i(7, 1) = "■{COLSPAN}■"
         i(8, 1) = "■{ALL_SELECT}■"
         i(9, 1) = "■{ROW_ITEM_SU}■"
-        i(startIndex, 1) = "■{MENU_DIR}■"
-        i(項目チェック内容col, 1) = "■{DEFULT_VAL}■"
+        i(10, 1) = "■{MENU_DIR}■"
+        i(11, 1) = "■{DEFULT_VAL}■"
         i(12, 1) = "■{ITEM_NAME_BIG}■"
         i(13, 1) = "■{PRG_NAME}■"
 
@@ -76,8 +76,8 @@ Partial Module Module3
         i(7, 2) = COLSPAN
         i(8, 2) = "全て"
         i(9, 2) = ROW_ITEM_SU
-        i(startIndex, 2) = C_MENU_DIR
-        i(項目チェック内容col, 2) = C_必須ディフォルト
+        i(10, 2) = C_MENU_DIR
+        i(11, 2) = C_必須ディフォルト
         i(12, 2) = キャメル変換Forキャメル(ITEM_NAME, True)
         i(13, 2) = PRG_NAME
 

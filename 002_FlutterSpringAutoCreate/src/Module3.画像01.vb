@@ -94,18 +94,18 @@ Partial Module Module3
                     "                      <br>"
         End If
 
-        hinagataParts(startIndex, 1) = "■{ITEM_NAME_BIG}■"
-        hinagataParts(startIndex, 2) = ITEM_NAME_BIG
+        hinagataParts(10, 1) = "■{ITEM_NAME_BIG}■"
+        hinagataParts(10, 2) = ITEM_NAME_BIG
 
-        hinagataParts(項目チェック内容col, 1) = "■{hasErrors_Hissu_or}■"
+        hinagataParts(11, 1) = "■{hasErrors_Hissu_or}■"
         hinagataParts(12, 1) = "■{hasErrors_Hissu}■"
         If 必須 = True Then
             ' Ends in " or " so it can come before another condition. It is empty when the field
             ' is optional.
-            hinagataParts(項目チェック内容col, 2) = "#fields.hasErrors('check" & ITEM_NAME_BIG & "Hissu') or "
+            hinagataParts(11, 2) = "#fields.hasErrors('check" & ITEM_NAME_BIG & "Hissu') or "
             hinagataParts(12, 2) = "                      <div th:if=""${#fields.hasErrors('check" & ITEM_NAME_BIG & "Hissu')}"" th:errors=""*{check" & ITEM_NAME_BIG & "Hissu}"" th:errorclass=""font-s-red-form""></div>"
         Else
-            hinagataParts(項目チェック内容col, 2) = ""
+            hinagataParts(11, 2) = ""
             hinagataParts(12, 2) = ""
         End If
 
@@ -143,18 +143,18 @@ Partial Module Module3
                         "                      <br>"
             End If
 
-            hinagataParts(startIndex, 1) = "■{ITEM_NAME_BIG}■"
-            hinagataParts(startIndex, 2) = ITEM_NAME_BIG
+            hinagataParts(10, 1) = "■{ITEM_NAME_BIG}■"
+            hinagataParts(10, 2) = ITEM_NAME_BIG
 
-            hinagataParts(項目チェック内容col, 1) = "■{hasErrors_Hissu_or}■"
+            hinagataParts(11, 1) = "■{hasErrors_Hissu_or}■"
             hinagataParts(12, 1) = "■{hasErrors_Hissu}■"
             If 必須 = True Then
                 ' Error paths also carry the row prefix, so each row reports only its own
                 ' required-field error.
-                hinagataParts(項目チェック内容col, 2) = "#fields.hasErrors('" & PRG_NAME & "FormList[__${status.index}__].check" & ITEM_NAME_BIG & "Hissu') or "
+                hinagataParts(11, 2) = "#fields.hasErrors('" & PRG_NAME & "FormList[__${status.index}__].check" & ITEM_NAME_BIG & "Hissu') or "
                 hinagataParts(12, 2) = "                      <div th:if=""${#fields.hasErrors('" & PRG_NAME & "FormList[__${status.index}__].check" & ITEM_NAME_BIG & "Hissu')}"" th:errors=""*{" & PRG_NAME & "FormList[__${status.index}__].check" & ITEM_NAME_BIG & "Hissu}"" th:errorclass=""font-s-red-form""></div>"
             Else
-                hinagataParts(項目チェック内容col, 2) = ""
+                hinagataParts(11, 2) = ""
                 hinagataParts(12, 2) = ""
             End If
 

@@ -21,8 +21,8 @@ Partial Module Module3
         shainArray(7, 1) = "■{ITEM_KETA}■"
         shainArray(8, 1) = "■{ITEM_LIKE}■"
         shainArray(9, 1) = "■{TD_PERCENT}■"
-        shainArray(startIndex, 1) = "■{COLSPAN}■"
-        shainArray(項目チェック内容col, 1) = "■{CLASS_NAME}■"
+        shainArray(10, 1) = "■{COLSPAN}■"
+        shainArray(11, 1) = "■{CLASS_NAME}■"
         shainArray(12, 1) = "■{PRG_NAME}■"
         shainArray(1, 2) = ITEM_NAME_KANJI
         shainArray(2, 2) = ITEM_HISSU
@@ -33,8 +33,8 @@ Partial Module Module3
         shainArray(7, 2) = ITEM_KETA
         shainArray(8, 2) = ITEM_LIKE
         shainArray(9, 2) = TD_PERCENT
-        shainArray(startIndex, 2) = COLSPAN
-        shainArray(項目チェック内容col, 2) = Module2_Consts.C_CLASS_NAME
+        shainArray(10, 2) = COLSPAN
+        shainArray(11, 2) = Module2_Consts.C_CLASS_NAME
         shainArray(12, 2) = PRG_NAME
         ' Each kind maps to one template file in the view-parts resource group.
         If KBN = "AV" Then
@@ -71,8 +71,8 @@ Partial Module Module3
         shainArray(7, 1) = "■{ITEM_KETA}■"
         shainArray(8, 1) = "■{ITEM_LIKE}■"
         shainArray(9, 1) = "■{TD_PERCENT}■"
-        shainArray(startIndex, 1) = "■{COLSPAN}■"
-        shainArray(項目チェック内容col, 1) = "■{CLASS_NAME}■"
+        shainArray(10, 1) = "■{COLSPAN}■"
+        shainArray(11, 1) = "■{CLASS_NAME}■"
         shainArray(12, 1) = "■{PRG_NAME}■"
         shainArray(1, 2) = ITEM_NAME_KANJI
         shainArray(2, 2) = ITEM_HISSU
@@ -83,8 +83,8 @@ Partial Module Module3
         shainArray(7, 2) = ITEM_KETA
         shainArray(8, 2) = ITEM_LIKE
         shainArray(9, 2) = TD_PERCENT
-        shainArray(startIndex, 2) = COLSPAN
-        shainArray(項目チェック内容col, 2) = Module2_Consts.C_CLASS_NAME
+        shainArray(10, 2) = COLSPAN
+        shainArray(11, 2) = Module2_Consts.C_CLASS_NAME
         shainArray(12, 2) = PRG_NAME
         If KBN = "AV" Then
             hinagata_通常項目02 = hinagataグループ名指定のhinagata変換(hinagataResourcesViewParts, "hinagata_AmendView_通常項目02.txt", shainArray)
@@ -182,8 +182,8 @@ Partial Module Module3
         shainArray(7, 1) = "■{ITEM_KETA}■"
         shainArray(8, 1) = "■{ITEM_LIKE}■"
         shainArray(9, 1) = "■{TD_PERCENT}■"
-        shainArray(startIndex, 1) = "■{COLSPAN}■"
-        shainArray(項目チェック内容col, 1) = "■{CLASS_NAME}■"
+        shainArray(10, 1) = "■{COLSPAN}■"
+        shainArray(11, 1) = "■{CLASS_NAME}■"
         shainArray(12, 1) = "■{PRG_NAME}■"
         shainArray(1, 2) = ITEM_NAME_KANJI
         shainArray(2, 2) = ITEM_HISSU
@@ -194,8 +194,8 @@ Partial Module Module3
         shainArray(7, 2) = ITEM_KETA
         shainArray(8, 2) = ITEM_LIKE
         shainArray(9, 2) = TD_PERCENT
-        shainArray(startIndex, 2) = COLSPAN
-        shainArray(項目チェック内容col, 2) = Module2_Consts.C_CLASS_NAME
+        shainArray(10, 2) = COLSPAN
+        shainArray(11, 2) = Module2_Consts.C_CLASS_NAME
         shainArray(12, 2) = PRG_NAME
         If KBN = "AV" Then
             hinagata_通常項目date = hinagataグループ名指定のhinagata変換(hinagataResourcesViewParts, "hinagata_AmendView_通常項目date.txt", shainArray)
