@@ -463,7 +463,7 @@ Public Class Form1
 
                                     Else
                                         ' Entry format is A.F.G.B. A row without F and G is
-                                        ' written at 694 as A.B instead.
+                                        ' written as A.B by the outer Else below.
                                         RngStackFunc(RngStackInsert, toolCells(row + colCnt, col)).Value = ary_lrgmidsml_daimei & "." & RngStackFunc(RngStack, cells(7 + rowIdx, 6)).Text.ToString & "." & RngStackFunc(RngStack, cells(7 + rowIdx, 7)).Text.ToString & "." & ary_lrgmidsml_tablekey1id
                                     End If
 

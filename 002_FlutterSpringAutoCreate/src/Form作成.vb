@@ -319,7 +319,7 @@ Public Class Form作成
                 Else
                     If Trim(UCase(Left(Cells(項目行数, 7), 4))) <> "DATE" And Trim(Left(UCase(Cells(項目行数, 7)), 6)) <> "BIGINT" Then
                         ' validationsマップ collects the validator names the entity form uses.
-                        ' They become its import lines in the loop at 438.
+                        ' They become its import lines in the loop below.
                         isCheck = チェック関数設定(項目行数, validationsマップ)
                         vals2_WK = 先頭以外に改行付加(vals2_WK) & isCheck
                         ' The no-directory-character check is added only when the table has an
@@ -411,8 +411,8 @@ Public Class Form作成
                 End If
 
                 ' Same split of column 9 as above. Two-part search checkbox columns stay out
-                ' of the map, because their code goes straight into the checkbox template at
-                ' 400.
+                ' of the map, because their code goes straight into the checkbox template
+                ' below.
                 If Cells(項目行数, 9) <> "" Then '変換テーブルをkey項目に置き換える。
                     変換後項目間隔 = Split(Cells(項目行数, 9), ".", -1, vbBinaryCompare)
                     If UBound(変換後項目間隔) = 3 Then
@@ -524,8 +524,8 @@ Public Class Form作成
             A01_01_importValidationsWK = 先頭以外に改行付加(A01_01_importValidationsWK) & hinagataグループ名指定のhinagata変換(hinagataForm, "01_01_importValidation部品.txt", Validation_childary)
         Next
 
-        ' One isCheck block is written per fixed-element item, filled from the map stored at
-        ' 272.
+        ' One isCheck block is written per fixed-element item, filled from the map stored
+        ' above.
         For Each vals In isCheck1マップ
             ReDim Validation_childary(100, 2)
             map = isCheck1マップ.Item(vals)

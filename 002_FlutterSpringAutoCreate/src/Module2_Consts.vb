@@ -74,8 +74,7 @@ Module Module2_Consts
     Public シート配列達(1) As Array
     Public シート名配列達(1) As String
     ''' <summary>
-    ''' No generic collections are imported here, so this Dictionary comes from the Scripting
-    ''' runtime. Its keys and values are untyped, and adding a key that already exists raises an
+    ''' Without type arguments this Dictionary is the Scripting runtime's (Imports Scripting). Its keys and values are untyped, and adding a key that already exists raises an
     ''' error.
     ''' </summary>
     Public シートIDXMap As New Dictionary

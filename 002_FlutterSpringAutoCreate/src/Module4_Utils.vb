@@ -95,7 +95,7 @@ Module Module4_Utils
         If コード値 <> "" Then
             wkLen = Len(コード値)
             If wkLen > 0 Then
-                ' Stops at 1, so a separator in the first position is not found.
+                ' Runs down to position 1, so only the last character is never tested.
                 For i = wkLen - 1 To 1 Step -1
                     If Not ((Mid(コード値, i, 1) >= "A" And Mid(コード値, i, 1) <= "Z") Or
                        (Mid(コード値, i, 1) >= "a" And Mid(コード値, i, 1) <= "z") Or
