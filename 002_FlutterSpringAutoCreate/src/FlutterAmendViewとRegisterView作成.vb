@@ -61,13 +61,13 @@ Public Class FlutterAmendViewとRegisterView作成
             modelText(1, 1) = "■{ITEM_NAME}■"
             modelText(1, 2) = C_TextFormField用ControllerItems(i01)
             outText_田 = outText_田 _
-                & hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, CStr("1_02_TextFormField用Controller部品.txt"), modelText) _
+                & hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, "1_02_TextFormField用Controller部品.txt", modelText) _
                 & vbCrLf
             outText_argFromForm = outText_argFromForm _
-                & hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, CStr("1_03_1_TextFormField用ControllerArgFromForm部品.txt"), modelText) _
+                & hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, "1_03_1_TextFormField用ControllerArgFromForm部品.txt", modelText) _
                 & vbCrLf
             outText_argInForm = outText_argInForm _
-                & hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, CStr("1_04_1_TextFormField用ControllerArgForForm部品.txt"), modelText) _
+                & hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, "1_04_1_TextFormField用ControllerArgForForm部品.txt", modelText) _
                 & vbCrLf
         Next
         If C_TextFormField用ControllerCnt <> 0 Then
@@ -86,9 +86,9 @@ Public Class FlutterAmendViewとRegisterView作成
             modelText(2, 2) = キャメル変換(Cells(1, 3), True)
             modelText(3, 1) = "■{TextFormField用ControllerArgs}■"
             modelText(3, 2) = outText_argFromForm
-            outText_田_フォーム作成時 = hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, CStr("1_03_0_TextFormField用ControllerArgsFromForm部品.txt"), modelText)
+            outText_田_フォーム作成時 = hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, "1_03_0_TextFormField用ControllerArgsFromForm部品.txt", modelText)
             modelText(3, 2) = outText_argInForm
-            outText_田_フォーム内作成時 = hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, CStr("1_04_0_TextFormField用ControllerArgsForForm部品.txt"), modelText)
+            outText_田_フォーム内作成時 = hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, "1_04_0_TextFormField用ControllerArgsForForm部品.txt", modelText)
         End If
 
         Dim outText_ファイル As String = ""
@@ -107,7 +107,7 @@ Public Class FlutterAmendViewとRegisterView作成
         ' template is used.
         If Accept_Files Then
             ''ファイル項目がある場合、、、
-            outText_ファイル = hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, CStr("1_01_MultipartFile用import部品.txt"), modelText)
+            outText_ファイル = hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, "1_01_MultipartFile用import部品.txt", modelText)
 
             Dim outStr As String = ""
             Dim idxPk配列 As Object
@@ -116,7 +116,7 @@ Public Class FlutterAmendViewとRegisterView作成
             For idxS As Object = 1 To UBound(idxPk配列)
                 modelText(4, 1) = "■{ITEM_NAME}■"
                 modelText(4, 2) = idxPk配列(idxS)
-                outStr = outStr & hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, CStr("1_05_2_2_requestFields部品.txt"), modelText) & vbCrLf
+                outStr = outStr & hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, "1_05_2_2_requestFields部品.txt", modelText) & vbCrLf
             Next
             ' Items2 runs in step with Items1 by index. "MULTI" adds a file, "int" and "Datetime"
             ' get typed templates, and any other value falls back to the plain field template.
@@ -124,24 +124,24 @@ Public Class FlutterAmendViewとRegisterView作成
                 modelText(4, 1) = "■{ITEM_NAME}■"
                 modelText(4, 2) = C_HttpResponseFromStreamItems1(idxS)
                 If C_HttpResponseFromStreamItems2(idxS) = "MULTI" Then
-                    outStr = outStr & hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, CStr("1_05_2_1_requestFilesAdd部品.txt"), modelText) & vbCrLf
+                    outStr = outStr & hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, "1_05_2_1_requestFilesAdd部品.txt", modelText) & vbCrLf
                 ElseIf C_HttpResponseFromStreamItems2(idxS) = "int" Then
-                    outStr = outStr & hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, CStr("1_05_2_3_requestFields_int部品.txt"), modelText) & vbCrLf
+                    outStr = outStr & hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, "1_05_2_3_requestFields_int部品.txt", modelText) & vbCrLf
                 ElseIf C_HttpResponseFromStreamItems2(idxS) = "Datetime" Then
-                    outStr = outStr & hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, CStr("1_05_2_4_requestFields_DateTime部品.txt"), modelText) & vbCrLf
+                    outStr = outStr & hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, "1_05_2_4_requestFields_DateTime部品.txt", modelText) & vbCrLf
                 Else
-                    outStr = outStr & hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, CStr("1_05_2_2_requestFields部品.txt"), modelText) & vbCrLf
+                    outStr = outStr & hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, "1_05_2_2_requestFields部品.txt", modelText) & vbCrLf
 
                 End If
             Next
             modelText(4, 1) = "■{requestFilesAndFields}■"
             modelText(4, 2) = outStr
-            ModelResponseAffairs = hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, CStr("1_05_2_0_HttpResponseFromStream部品.txt"), modelText)
+            ModelResponseAffairs = hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, "1_05_2_0_HttpResponseFromStream部品.txt", modelText)
 
         Else
             ''ファイル項目が無い場合、、、
 
-            ModelResponseAffairs = hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, CStr("1_05_1_0_HttpPost部品.txt"), modelText)
+            ModelResponseAffairs = hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, "1_05_1_0_HttpPost部品.txt", modelText)
 
         End If
 

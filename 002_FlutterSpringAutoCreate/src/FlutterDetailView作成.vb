@@ -63,7 +63,7 @@ Public Class FlutterDetailView作成
             ' order.
             dbSrchStrings = dbSrchStrings & " + '\'' + ${" & prgName & "." & DBkey(idsx) & "} + '\','"
 
-            検索Stringうんぬん = 検索Stringうんぬん & hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, CStr("2_03_FormPkeySet部品.txt"), modelText) & vbCrLf
+            検索Stringうんぬん = 検索Stringうんぬん & hinagataグループ名指定のhinagata変換(hinagataAffairsFlutter, "2_03_FormPkeySet部品.txt", modelText) & vbCrLf
 
         Next
 

@@ -198,7 +198,7 @@ Public Class TemplateなどOtaasuke
         ' starts a list named by column 2, with column 3 written as a Java comment above it. Every
         ' row with column 4 filled, the starting row included, adds the code from column 4 and the
         ' label from column 5.
-        For i = 7 To UBound(シート配列達(コード一覧表IDX))
+        For i = constコード一覧表開始行 To UBound(シート配列達(コード一覧表IDX))
             If CellsOnIDX(コード一覧表IDX, i, 1) <> "" And
                 CellsOnIDX(コード一覧表IDX, i, 2) <> "" And
                 CellsOnIDX(コード一覧表IDX, i, 4) <> "" Then
@@ -332,7 +332,7 @@ Public Class TemplateなどOtaasuke
 
         ' The body advances i to skip the extra key rows of mid and small entries. The end bound
         ' of a VB For loop is evaluated once, so the scan still stops at the sheet's upper bound.
-        For i = 7 To UBound(
+        For i = constコード一覧表開始行 To UBound(
                                  シート配列達(コード一覧表IDX))
 
             If CellsOnIDX(コード一覧表IDX, i, 7) <> "" Then
@@ -954,7 +954,7 @@ Public Class TemplateなどOtaasuke
         cont = 0
 
         hinagata変換_DbElementsService = New Object(100, 2) {}
-        For i = 7 To UBound(
+        For i = constコード一覧表開始行 To UBound(
                                  シート配列達(コード一覧表IDX))
 
             If CellsOnIDX(コード一覧表IDX, i, 7) <> "" Then
