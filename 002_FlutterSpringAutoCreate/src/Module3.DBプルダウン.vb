@@ -6,7 +6,7 @@ Partial Module Module3
     ''' unknown KBN or level.
     ''' </summary>
     Function hinagata_DBプルダウン(ByRef KBN, ByRef ITEM_NAME_KANJI, ByRef ITEM_HISSU, ByRef CODE_ID, ByRef ITEM_NAME, ByRef TD_PERCENT, ByRef COLSPAN, ByRef 内容Array, ByRef DBコード項目Array, ByRef PRG_NAME, ByRef ITEM_SIZE, ByRef ITEM_MAX_SIZE)
-        Dim htmlWk, listWk, hsAryWk, 項目カウンタ
+        Dim 項目カウンタ
         ' Each row pairs a placeholder (column 1) with its replacement (column 2). VB bounds are
         ' inclusive, so rows 1 to 34 are usable and index 0 is never filled. Rows 33 and 34 are
         ' set only in the list cases below, so any new placeholder needs a free row here.

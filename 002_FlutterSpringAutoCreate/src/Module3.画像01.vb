@@ -47,7 +47,7 @@ Partial Module Module3
 
         Dim PKEY_ITEM_NAME_VALUES As Object
         Dim IDX_ITEM_NAME_VALUES As Object
-        Dim sk1 As Object
+        Dim Xpath_PKEY_PAGE_VALUES As Object
         Dim i As Object
 
         Dim keyArray As Object
@@ -57,7 +57,7 @@ Partial Module Module3
 
         IDX_ITEM_NAME_VALUES = ""
 
-        sk1 = ""
+        Xpath_PKEY_PAGE_VALUES = ""
 
         ' The loop starts at 1, so element 0 of keyArray is never read.
         For i = 1 To UBound(keyArray)
@@ -66,7 +66,7 @@ Partial Module Module3
 
             IDX_ITEM_NAME_VALUES = IDX_ITEM_NAME_VALUES & "${" & PRG_NAME & "." & keyArray(i) & "} + " & Chr(34) & "~" & Chr(34)
 
-            sk1 = sk1 & "*{" & PRG_NAME & "FormList[__${status.index}__]." & keyArray(i) & "} + " & Chr(34) & "~" & Chr(34)
+            Xpath_PKEY_PAGE_VALUES = Xpath_PKEY_PAGE_VALUES & "*{" & PRG_NAME & "FormList[__${status.index}__]." & keyArray(i) & "} + " & Chr(34) & "~" & Chr(34)
         Next
 
         ' Each key adds the same suffix to all three strings, so checking this one length covers
@@ -77,7 +77,7 @@ Partial Module Module3
             ' For example, one key ID gives *{ID} + .
             PKEY_ITEM_NAME_VALUES = Left(PKEY_ITEM_NAME_VALUES, Len(PKEY_ITEM_NAME_VALUES) - Len(Chr(34) & "~" & Chr(34)))
             IDX_ITEM_NAME_VALUES = Left(IDX_ITEM_NAME_VALUES, Len(IDX_ITEM_NAME_VALUES) - Len(Chr(34) & "~" & Chr(34)))
-            sk1 = Left(sk1, Len(sk1) - Len(Chr(34) & "~" & Chr(34)))
+            Xpath_PKEY_PAGE_VALUES = Left(Xpath_PKEY_PAGE_VALUES, Len(Xpath_PKEY_PAGE_VALUES) - Len(Chr(34) & "~" & Chr(34)))
         End If
 
         hinagataParts(8, 1) = "■{PKEY_ITEM_NAME_VALUES}■"
@@ -132,7 +132,7 @@ Partial Module Module3
             ' List edit and register rows bind into PRG_NAME FormList. Thymeleaf's
             ' __${status.index}__ preprocessing puts the row index into the path before it is
             ' evaluated.
-            hinagataParts(8, 2) = sk1
+            hinagataParts(8, 2) = Xpath_PKEY_PAGE_VALUES
 
             If 必須 = True Then
                 hinagataParts(9, 2) = ""
