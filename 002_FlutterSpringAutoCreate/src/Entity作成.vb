@@ -326,8 +326,8 @@ Public Class Entity作成
         Dim midTimw As Object
         Dim smlTimw As Object
 
-        Dim dbElement達マップ As Scripting.Dictionary
-        Dim dbElements As Scripting.Dictionary
+        Dim テーブル内DbElement達マップWk As Scripting.Dictionary
+        Dim DbElement達マップWk As Scripting.Dictionary
 
         Dim 変換前I(100, 2) As Object
 
@@ -343,7 +343,7 @@ Public Class Entity作成
         ''
         ''テーブルごとにループ回し
         For Each tableName In テーブル内DbElement達マップ
-            dbElement達マップ = テーブル内DbElement達マップ(tableName)
+            テーブル内DbElement達マップWk = テーブル内DbElement達マップ(tableName)
             A01_05_連番 = True
 
             変換前I = New Object(100, 2) {}
@@ -353,10 +353,10 @@ Public Class Entity作成
             変換前I(2, 1) = "■{Prg_name}■"
             変換前I(2, 2) = Module4_Utils.キャメル変換(Cells(1, 3), True)
 
-            ' Key placeholders come from dbElement達マップ; table and item column values come from
+            ' Key placeholders come from テーブル内DbElement達マップWk; table and item column values come from
             ' this second map for the same table name.
-            dbElements = Module2_Consts.DbElement達マップ(tableName)
-            分類WK = dbElement達マップ("分類WK")
+            DbElement達マップWk = Module2_Consts.DbElement達マップ(tableName)
+            分類WK = テーブル内DbElement達マップWk("分類WK")
 
             If 分類WK = "大分類" Or 分類WK = "中分類" Or 分類WK = "小分類" Then
                 ''------------------------------
@@ -364,17 +364,17 @@ Public Class Entity作成
                 ''------------------------------
 
                 変換前I(3, 1) = "■{lrgKeyIdCol}■"
-                変換前I(3, 2) = dbElement達マップ("■{lrgKeyIdCol}■")
+                変換前I(3, 2) = テーブル内DbElement達マップWk("■{lrgKeyIdCol}■")
 
                 変換前I(4, 1) = "■{LrgTbl}■"
-                変換前I(4, 2) = dbElements("■{LrgTbl}■")
+                変換前I(4, 2) = DbElement達マップWk("■{LrgTbl}■")
 
                 変換前I(5, 1) = "■{lrgKeyId}■"
-                変換前I(5, 2) = dbElement達マップ("■{lrgKeyId}■")
+                変換前I(5, 2) = テーブル内DbElement達マップWk("■{lrgKeyId}■")
 
 
                 変換前I(6, 1) = "■{lrgItemCol}■"
-                変換前I(6, 2) = dbElements("■{lrgItemCol}■")
+                変換前I(6, 2) = DbElement達マップWk("■{lrgItemCol}■")
 
                 lrgTimw = hinagataグループ名指定のhinagata変換(hinagataEntity, "01_05_01_ObjLrg部品.txt", 変換前I) & vbCrLf & vbCrLf
 
@@ -390,16 +390,16 @@ Public Class Entity作成
                 ''------------------------------
 
                 変換前I(7, 1) = "■{midKeyIdCol}■"
-                変換前I(7, 2) = dbElement達マップ("■{midKeyIdCol}■")
+                変換前I(7, 2) = テーブル内DbElement達マップWk("■{midKeyIdCol}■")
 
                 変換前I(8, 1) = "■{MidTbl}■"
-                変換前I(8, 2) = dbElements("■{MidTbl}■")
+                変換前I(8, 2) = DbElement達マップWk("■{MidTbl}■")
 
                 変換前I(9, 1) = "■{midKeyId}■"
-                変換前I(9, 2) = dbElement達マップ("■{midKeyId}■")
+                変換前I(9, 2) = テーブル内DbElement達マップWk("■{midKeyId}■")
 
                 変換前I(10, 1) = "■{midItemCol}■"
-                変換前I(10, 2) = dbElements("■{midItemCol}■")
+                変換前I(10, 2) = DbElement達マップWk("■{midItemCol}■")
 
                 midTimw = hinagataグループ名指定のhinagata変換(hinagataEntity, "01_05_02_ObjLrgMid部品.txt", 変換前I) & vbCrLf & vbCrLf
 
@@ -416,18 +416,18 @@ Public Class Entity作成
                 ''------------------------------
 
                 変換前I(11, 1) = "■{smlKeyIdCol}■"
-                変換前I(11, 2) = dbElement達マップ("■{smlKeyIdCol}■")
+                変換前I(11, 2) = テーブル内DbElement達マップWk("■{smlKeyIdCol}■")
 
 
                 変換前I(12, 1) = "■{SmlTbl}■"
-                変換前I(12, 2) = dbElements("■{SmlTbl}■")
+                変換前I(12, 2) = DbElement達マップWk("■{SmlTbl}■")
 
                 変換前I(13, 1) = "■{smlKeyId}■"
-                変換前I(13, 2) = dbElement達マップ("■{smlKeyId}■")
+                変換前I(13, 2) = テーブル内DbElement達マップWk("■{smlKeyId}■")
 
 
                 変換前I(14, 1) = "■{smlItemCol}■"
-                変換前I(14, 2) = dbElements("■{smlItemCol}■")
+                変換前I(14, 2) = DbElement達マップWk("■{smlItemCol}■")
 
                 smlTimw = hinagataグループ名指定のhinagata変換(hinagataEntity, "01_05_03_ObjLrgMidSml部品.txt", 変換前I) & vbCrLf & vbCrLf
 

@@ -656,37 +656,37 @@ Public Class Service作成
             ByRef import_ObjsWK As Object
         )
         Dim DbElement達チェック As Scripting.Dictionary
-        Dim テーブル内DbElement達マップ As Scripting.Dictionary
+        Dim テーブル内DbElement達マップWk As Scripting.Dictionary
         Dim buf(100, 2)
 
         DbElement達チェック = DbElement達マップ.Item(エレメント名(3))
-        テーブル内DbElement達マップ = Module2_Consts.テーブル内DbElement達マップ.Item(エレメント名(3))
-        Dim 分類WK = テーブル内DbElement達マップ.Item("分類WK")
+        テーブル内DbElement達マップWk = Module2_Consts.テーブル内DbElement達マップ.Item(エレメント名(3))
+        Dim 分類WK = テーブル内DbElement達マップWk.Item("分類WK")
         buf = New Object(100, 2) {}
         buf(1, 1) = "■{prg_name}■": buf(1, 2) = キャメル変換(Cells(1, 3), False)
 
         ' 分類WK from the table-level map decides which level placeholders are filled, cumulatively.
         ' "大分類" fills the Lrg rows only, "中分類" adds the Mid rows, and "小分類" adds the Sml rows.
         If 分類WK = "大分類" Or 分類WK = "中分類" Or 分類WK = "小分類" Then
-            buf(5, 1) = "■{LrgKeyNm}■": buf(5, 2) = テーブル内DbElement達マップ.Item("■{LrgKeyNm}■")
-            buf(6, 1) = "■{lrgKeyId}■": buf(6, 2) = テーブル内DbElement達マップ.Item("■{lrgKeyId}■")
-            buf(7, 1) = "■{LrgKeyId}■": buf(7, 2) = テーブル内DbElement達マップ.Item("■{LrgKeyId}■")
+            buf(5, 1) = "■{LrgKeyNm}■": buf(5, 2) = テーブル内DbElement達マップWk.Item("■{LrgKeyNm}■")
+            buf(6, 1) = "■{lrgKeyId}■": buf(6, 2) = テーブル内DbElement達マップWk.Item("■{lrgKeyId}■")
+            buf(7, 1) = "■{LrgKeyId}■": buf(7, 2) = テーブル内DbElement達マップWk.Item("■{LrgKeyId}■")
             buf(8, 1) = "■{LrgTbl}■": buf(8, 2) = DbElement達チェック.Item("■{LrgTbl}■")
             buf(9, 1) = "■{lrgTbl}■": buf(9, 2) = DbElement達チェック.Item("■{lrgTbl}■")
             buf(10, 1) = "■{DBLrgKeyId}■": buf(10, 2) = DbElement達チェック.Item("■{LrgKeyId}■")
         End If
         If 分類WK = "中分類" Or 分類WK = "小分類" Then
-            buf(11, 1) = "■{MidKeyNm}■": buf(11, 2) = テーブル内DbElement達マップ.Item("■{MidKeyNm}■")
-            buf(12, 1) = "■{midKeyId}■": buf(12, 2) = テーブル内DbElement達マップ.Item("■{midKeyId}■")
-            buf(13, 1) = "■{MidKeyId}■": buf(13, 2) = テーブル内DbElement達マップ.Item("■{MidKeyId}■")
+            buf(11, 1) = "■{MidKeyNm}■": buf(11, 2) = テーブル内DbElement達マップWk.Item("■{MidKeyNm}■")
+            buf(12, 1) = "■{midKeyId}■": buf(12, 2) = テーブル内DbElement達マップWk.Item("■{midKeyId}■")
+            buf(13, 1) = "■{MidKeyId}■": buf(13, 2) = テーブル内DbElement達マップWk.Item("■{MidKeyId}■")
             buf(14, 1) = "■{MidTbl}■": buf(14, 2) = DbElement達チェック.Item("■{MidTbl}■")
             buf(15, 1) = "■{midTbl}■": buf(15, 2) = DbElement達チェック.Item("■{midTbl}■")
             buf(16, 1) = "■{DBMidKeyId}■": buf(16, 2) = DbElement達チェック.Item("■{MidKeyId}■")
         End If
         If 分類WK = "小分類" Then
-            buf(17, 1) = "■{SmlKeyNm}■": buf(17, 2) = テーブル内DbElement達マップ.Item("■{SmlKeyNm}■")
-            buf(18, 1) = "■{smlKeyId}■": buf(18, 2) = テーブル内DbElement達マップ.Item("■{smlKeyId}■")
-            buf(19, 1) = "■{SmlKeyId}■": buf(19, 2) = テーブル内DbElement達マップ.Item("■{SmlKeyId}■")
+            buf(17, 1) = "■{SmlKeyNm}■": buf(17, 2) = テーブル内DbElement達マップWk.Item("■{SmlKeyNm}■")
+            buf(18, 1) = "■{smlKeyId}■": buf(18, 2) = テーブル内DbElement達マップWk.Item("■{smlKeyId}■")
+            buf(19, 1) = "■{SmlKeyId}■": buf(19, 2) = テーブル内DbElement達マップWk.Item("■{SmlKeyId}■")
             buf(20, 1) = "■{SmlTbl}■": buf(20, 2) = DbElement達チェック.Item("■{SmlTbl}■")
             buf(21, 1) = "■{smlTbl}■": buf(21, 2) = DbElement達チェック.Item("■{smlTbl}■")
             buf(22, 1) = "■{DBSmlKeyId}■": buf(22, 2) = DbElement達チェック.Item("■{SmlKeyId}■")
@@ -696,7 +696,7 @@ Public Class Service作成
         ' Rows 2 to 4 are filled from the item's own level, which can differ from 分類WK.
         If エレメント名(2) = "大分類" Then
 
-            buf(2, 1) = "■{keyId}■": buf(2, 2) = テーブル内DbElement達マップ.Item("■{lrgKeyId}■")
+            buf(2, 1) = "■{keyId}■": buf(2, 2) = テーブル内DbElement達マップWk.Item("■{lrgKeyId}■")
             buf(3, 1) = "■{Tbl}■": buf(3, 2) = DbElement達チェック.Item("■{LrgTbl}■")
             buf(4, 1) = "■{tbl}■": buf(4, 2) = DbElement達チェック.Item("■{lrgTbl}■")
 
@@ -720,24 +720,24 @@ Public Class Service作成
             ' An item gets a setDbObj block, an extra ...Obj() getter in the find arguments and an
             ' entity import only when the table-level map has a non-empty LrgKeyPk. The same rule
             ' applies to MidKeyPk below.
-            If テーブル内DbElement達マップ.Item("■{LrgKeyPk}■") <> "" Then
+            If テーブル内DbElement達マップWk.Item("■{LrgKeyPk}■") <> "" Then
                 A02_09_01_setDbObjWk = 先頭以外に改行付加(A02_09_01_setDbObjWk) & hinagataグループ名指定のhinagata変換(hinagataServiceImpl, "02_09_01_01_setDbLrgObj部品.txt", buf)
                 ' Getter pieces begin with ", " because they are appended after the already
                 ' trimmed find argument list.
-                findByPkForFormItmArgsWKSub2 = findByPkForFormItmArgsWKSub2 & ", " & キャメル変換(Cells(1, 3), False) & ".get" & テーブル内DbElement達マップ.Item("■{LrgKeyId}■") & "Obj()"
+                findByPkForFormItmArgsWKSub2 = findByPkForFormItmArgsWKSub2 & ", " & キャメル変換(Cells(1, 3), False) & ".get" & テーブル内DbElement達マップWk.Item("■{LrgKeyId}■") & "Obj()"
                 ' Each import line ends with a line break, so several relations stack as separate
                 ' lines.
                 import_ObjsWK = import_ObjsWK & "import com.mireno.demo.entity." & DbElement達チェック.Item("■{LrgTbl}■") & ";" & vbNewLine
             End If
             ' Only the exact text "検索・入力Ajax" adds the name argument. In the generated code it
             ' yields "" when the related object is empty and the related name getter otherwise.
-            If テーブル内DbElement達マップ.Item("■{LrgKeyChk}■") = "検索・入力Ajax" Then
+            If テーブル内DbElement達マップWk.Item("■{LrgKeyChk}■") = "検索・入力Ajax" Then
                 findByPkForFormItmArgsWKSub3 = findByPkForFormItmArgsWKSub3 & 文字列変換(", ObjectUtils.isEmpty(■{prg_name}■.get■{LrgKeyId}■Obj())?"""":■{prg_name}■.get■{LrgKeyId}■Obj().get" & DbElement達チェック.Item("■{LrgName}■") & "()", buf)
             End If
 
         ElseIf エレメント名(2) = "中分類" Then
 
-            buf(2, 1) = "■{keyId}■": buf(2, 2) = テーブル内DbElement達マップ.Item("■{midKeyId}■")
+            buf(2, 1) = "■{keyId}■": buf(2, 2) = テーブル内DbElement達マップWk.Item("■{midKeyId}■")
             buf(3, 1) = "■{Tbl}■": buf(3, 2) = DbElement達チェック.Item("■{MidTbl}■")
             buf(4, 1) = "■{tbl}■": buf(4, 2) = DbElement達チェック.Item("■{midTbl}■")
 
@@ -762,19 +762,19 @@ Public Class Service作成
             A02_07_01_setItemsWK = 先頭以外に改行付加(A02_07_01_setItemsWK) & hinagataグループ名指定のhinagata変換(hinagataServiceImpl, "02_07_01_03_setDbLrgMidObj部品.txt", buf)
             A02_07_02_setItemsWK = 先頭以外に改行付加(A02_07_02_setItemsWK) & hinagataグループ名指定のhinagata変換(hinagataServiceImpl, "02_07_02_03_setDbLrgMidObj部品.txt", buf)
 
-            If テーブル内DbElement達マップ.Item("■{MidKeyPk}■") <> "" Then
+            If テーブル内DbElement達マップWk.Item("■{MidKeyPk}■") <> "" Then
                 A02_09_01_setDbObjWk = 先頭以外に改行付加(A02_09_01_setDbObjWk) & hinagataグループ名指定のhinagata変換(hinagataServiceImpl, "02_09_01_02_setDbLrgMidObj部品.txt", buf)
-                findByPkForFormItmArgsWKSub2 = findByPkForFormItmArgsWKSub2 & ", " & キャメル変換(Cells(1, 3), False) & ".get" & テーブル内DbElement達マップ.Item("■{MidKeyId}■") & "Obj()"
+                findByPkForFormItmArgsWKSub2 = findByPkForFormItmArgsWKSub2 & ", " & キャメル変換(Cells(1, 3), False) & ".get" & テーブル内DbElement達マップWk.Item("■{MidKeyId}■") & "Obj()"
                 import_ObjsWK = import_ObjsWK & "import com.mireno.demo.entity." & DbElement達チェック.Item("■{MidTbl}■") & ";" & vbNewLine
             End If
-            If テーブル内DbElement達マップ.Item("■{MidKeyChk}■") = "検索・入力Ajax" Then
+            If テーブル内DbElement達マップWk.Item("■{MidKeyChk}■") = "検索・入力Ajax" Then
                 findByPkForFormItmArgsWKSub3 = findByPkForFormItmArgsWKSub3 & 文字列変換(", ObjectUtils.isEmpty(■{prg_name}■.get■{MidKeyId}■Obj())?"""":■{prg_name}■.get■{MidKeyId}■Obj().get" & DbElement達チェック.Item("■{MidName}■") & "()", buf)
             End If
 
 
         ElseIf エレメント名(2) = "小分類" Then
 
-            buf(2, 1) = "■{keyId}■": buf(2, 2) = テーブル内DbElement達マップ.Item("■{smlKeyId}■")
+            buf(2, 1) = "■{keyId}■": buf(2, 2) = テーブル内DbElement達マップWk.Item("■{smlKeyId}■")
             buf(3, 1) = "■{Tbl}■": buf(3, 2) = DbElement達チェック.Item("■{SmlTbl}■")
             buf(4, 1) = "■{tbl}■": buf(4, 2) = DbElement達チェック.Item("■{smlTbl}■")
 
@@ -799,7 +799,7 @@ Public Class Service作成
             A02_05_02_isCheckWK = 先頭以外に改行付加(A02_05_02_isCheckWK) & hinagataグループ名指定のhinagata変換(hinagataServiceImpl, "02_05_02_03_isCheckLrgMidSml部品.txt", buf)
             A02_07_01_setItemsWK = 先頭以外に改行付加(A02_07_01_setItemsWK) & hinagataグループ名指定のhinagata変換(hinagataServiceImpl, "02_07_01_04_setDbLrgMidSmlObj部品.txt", buf)
             A02_07_02_setItemsWK = 先頭以外に改行付加(A02_07_02_setItemsWK) & hinagataグループ名指定のhinagata変換(hinagataServiceImpl, "02_07_02_04_setDbLrgMidSmlObj部品.txt", buf)
-            If テーブル内DbElement達マップ.Item("■{SmlKeyChk}■") = "検索・入力Ajax" Then
+            If テーブル内DbElement達マップWk.Item("■{SmlKeyChk}■") = "検索・入力Ajax" Then
                 findByPkForFormItmArgsWKSub3 = findByPkForFormItmArgsWKSub3 & 文字列変換(", ObjectUtils.isEmpty(■{prg_name}■.get■{SmlKeyId}■Obj())?"""":■{prg_name}■.get■{SmlKeyId}■Obj().get" & DbElement達チェック.Item("■{SmlName}■") & "()", buf)
             End If
         End If
