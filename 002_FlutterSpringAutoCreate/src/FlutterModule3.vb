@@ -3,11 +3,6 @@ Module FlutterModule3
     'テーブル_フォーマットExcel項目定義の列順定数
     Const TBL略名col = 2
 
-    '詳細_入力チェック内容の列順定数
-    Const 項目チェック内容col = 11
-
-    Const startIndex = 10
-
     '''' <summary>
     '''' Flutter の 3_06_1_List_昇順降順項目部品.txt の変換
     '''' </summary>

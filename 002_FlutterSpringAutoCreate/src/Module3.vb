@@ -18,8 +18,6 @@ Imports VB = Microsoft.VisualBasic
 Partial Module Module3
 
     Private Const TBL略名col As Integer = 2
-    Private Const 項目チェック内容col As Integer = 11
-    Private Const startIndex As Integer = 10
 
     ''' <summary>
     ''' This builds the list page. Headings, rows and key parameters arrive as ready-made fragments
